@@ -1,0 +1,544 @@
+Imports System.Timers
+Imports System.KIMO.Classe_200_300
+Imports System.KIMO.Classe_Sys
+
+Imports LCC300.Send_Config_Form
+Imports LCC300.Parametre_Instrument_Form
+Imports LCC300.General_Form
+
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Graphics
+Imports System.Runtime.Serialization.Formatters.Binary
+
+
+Partial Public Class Main_Frm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Toggles the bit of every segment outline under the click, stores the result for this digit,
+    ''' then redraws it. Any exception, such as a non-numeric Tag or an index outside Code, is
+    ''' swallowed, and the click changes nothing from that point on.
+    ''' </summary>
+    Private Sub PictureLCD8_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD8.MouseDown
+        Dim _PaintPicture As Graphics
+        Dim _Touch As Long
+        Dim _Quad As System.Drawing.Region
+        Dim tmp As Long
+        Try
+
+            Show_or_Not()
+            ' Segment editing only happens when a designation is set. Otherwise the click is
+            ' ignored.
+            If NG.Designation <> "" Then
+                'Graphic
+                _PaintPicture = sender.CreateGraphics
+
+                ' Start at bit 14 (16384) and halve after each outline. The 15 tests then cover
+                ' 16384, 8192, ... down to 1, one bit per path.
+                _Touch = 16384
+                'Touch
+                tmp = Code(Val(sender.Tag) - 1000)
+
+                ' For AP208 the path order is the exact reverse of the other ranges. Bit 14 is
+                ' Path9 there and Path1 otherwise, and bit 0 is Path1 there and Path9 otherwise.
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path9)
+                Else
+                    _Quad = New Region(Path1)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    ' A set bit is cleared and a clear bit is added. Adding only when the bit is
+                    ' clear acts like Or, so it never carries into a neighbouring bit.
+                    If (tmp And _Touch) = _Touch Then
+                        ' Subtracting the bit from &H7FFF clears it and also drops any bit above
+                        ' 14. For example, 16384 gives the mask &H3FFF and 8192 gives &H5FFF.
+                        tmp = tmp And (&H7FFF - _Touch)
+
+                    Else
+                        tmp = tmp + _Touch
+
+                    End If
+                    ' Written back at once. If outlines overlap at the click point, each one
+                    ' toggles its own bit in the same click.
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                ' Move to the next lower bit for the next outline.
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path11)
+                Else
+                    _Quad = New Region(Path3)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path13)
+                Else
+                    _Quad = New Region(Path5)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path8)
+                Else
+                    _Quad = New Region(Path6)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path14)
+                Else
+                    _Quad = New Region(Path4)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path12)
+                Else
+                    _Quad = New Region(Path2)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path10)
+                Else
+                    _Quad = New Region(Path7)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                ' Path15 is not swapped for AP208. It holds the middle bit (128) of the mirrored
+                ' order, so it maps to the same bit either way.
+                _Quad = New Region(Path15)
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path7)
+                Else
+                    _Quad = New Region(Path10)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path2)
+                Else
+                    _Quad = New Region(Path12)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path4)
+                Else
+                    _Quad = New Region(Path14)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path6)
+                Else
+                    _Quad = New Region(Path8)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path5)
+                Else
+                    _Quad = New Region(Path13)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path3)
+                Else
+                    _Quad = New Region(Path11)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                _Touch = _Touch \ 2
+
+                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                    _Quad = New Region(Path1)
+                Else
+                    _Quad = New Region(Path9)
+                End If
+
+                If _Quad.IsVisible(e.X, e.Y) Then
+
+                    If (tmp And _Touch) = _Touch Then
+                        tmp = tmp And (&H7FFF - _Touch)
+                    Else
+                        tmp = tmp + _Touch
+                    End If
+
+                    Code(Val(sender.Tag) - 1000) = tmp
+
+                End If
+
+                _Quad = Nothing
+
+                ' The digit is redrawn once, after all 15 tests, so it shows the final code rather
+                ' than an intermediate one.
+                Rafraichit_LCD(sender)
+
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Hover feedback. Each outline is drawn with the On colour if it contains the pointer and the
+    ''' Off colour if not. Paths are used as they are, with no AP208 mirroring, because nothing is
+    ''' stored here. There is no exception handling, so a failure in this handler propagates.
+    ''' </summary>
+    Private Sub PictureLCD9_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD9.MouseMove
+        Dim _PaintPicture As Graphics
+        Dim _Quad As System.Drawing.Region
+        Dim _Pen As System.Drawing.Pen
+
+        Show_or_Not()
+
+        ' IndexOf returns -1 when "AT" is absent and 0 when the designation starts with "AT". Both
+        ' cases are excluded, so hover drawing only happens when "AT" appears after the first
+        ' character.
+        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+
+            'Graphic
+            _PaintPicture = sender.CreateGraphics
+
+            ' Every outline is redrawn on each move. An outline the pointer has just left is
+            ' therefore painted back in the Off colour.
+            _Quad = New Region(Path1)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path1)
+
+            _Quad = New Region(Path3)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path3)
+
+            _Quad = New Region(Path5)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path5)
+
+            _Quad = New Region(Path6)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path6)
+
+            _Quad = New Region(Path4)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path4)
+
+            _Quad = New Region(Path2)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path2)
+
+            _Quad = New Region(Path7)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path7)
+
+            _Quad = New Region(Path15)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path15)
+
+            _Quad = New Region(Path10)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path10)
+
+            _Quad = New Region(Path12)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path12)
+
+            _Quad = New Region(Path14)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path14)
+
+            _Quad = New Region(Path8)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path8)
+
+            _Quad = New Region(Path13)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path13)
+
+            _Quad = New Region(Path11)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path11)
+
+            _Quad = New Region(Path9)
+            If _Quad.IsVisible(e.X, e.Y) Then
+                _Pen = New Pen(ColorBorderOn)
+            Else
+                _Pen = New Pen(ColorBorderOff)
+            End If
+            _PaintPicture.DrawPath(_Pen, Path9)
+
+            ' After the borders are drawn, the neighbouring digits 10 to 12 are refreshed.
+            ' PictureLCD9 itself is not passed here.
+            Rafraichit_LCD(PictureLCD10)
+
+            Rafraichit_LCD(PictureLCD11)
+
+            Rafraichit_LCD(PictureLCD12)
+
+        End If 'AT
+    End Sub
+
+
+End Class
