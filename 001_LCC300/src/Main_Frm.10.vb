@@ -380,7 +380,7 @@ Partial Public Class Main_Frm
 
             ' Only these two ranges show readouts. Any other range hides all twelve boxes in the
             ' Else branch.
-            If NG.Gamme = Classe_300.Struct_Gamme.KIMO_LCC Or NG.Gamme = Classe_300.Struct_Gamme.KIMO_IRRMETER Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Or NG.Gamme = Classe_300.Struct_Gamme.Classe_ATT300 Then
 
                 'LCCETON
                 Dim k As Int32 = 0

@@ -35,9 +35,9 @@ Partial Public Class Main_Frm
                         ' The option list is rebuilt from empty, with one line per fitted option.
                         LabelOptions.Text = ""
 
-                        ' The display option is listed only for these four ranges. For other
+                        ' The display option is listed only for ranges 0, 1 and 15. For other
                         ' ranges NG.Afficheur is not shown.
-                        If (NG.Gamme = Thermo) Or (NG.Gamme = Thermocouple) Or (NG.Gamme = PressionAbs) Or (NG.Gamme = Anemo) Then
+                        If (NG.Gamme = Classe_200) Or (NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_300) Or (NG.Gamme = Classe_Etalon) Or (NG.Gamme = Classe_Etalon) Then
                             If NG.Afficheur Then LabelOptions.Text &= Resource.GetObject("Txt_Frm_Option1") & vbCrLf
                         End If
 
@@ -303,7 +303,7 @@ Partial Public Class Main_Frm
                 ' For Pression the path order is the exact reverse of the other ranges (9, 11, 13,
                 ' 8, 14, 12, 10, 15, 7, 2, 4, 6, 5, 3, 1 against 1, 3, 5, 6, 4, 2, 7, 15, 10, 12,
                 ' 14, 8, 13, 11, 9), so the same outline sets the mirrored bit.
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path9)
                 Else
                     Reg = New Region(Path1)
@@ -327,7 +327,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path11)
                 Else
                     Reg = New Region(Path3)
@@ -344,7 +344,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path13)
                 Else
                     Reg = New Region(Path5)
@@ -361,7 +361,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path8)
                 Else
                     Reg = New Region(Path6)
@@ -378,7 +378,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path14)
                 Else
                     Reg = New Region(Path4)
@@ -395,7 +395,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path12)
                 Else
                     Reg = New Region(Path2)
@@ -412,7 +412,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path10)
                 Else
                     Reg = New Region(Path7)
@@ -444,7 +444,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path7)
                 Else
                     Reg = New Region(Path10)
@@ -461,7 +461,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path2)
                 Else
                     Reg = New Region(Path12)
@@ -478,7 +478,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path4)
                 Else
                     Reg = New Region(Path14)
@@ -495,7 +495,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path6)
                 Else
                     Reg = New Region(Path8)
@@ -512,7 +512,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path5)
                 Else
                     Reg = New Region(Path13)
@@ -529,7 +529,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path3)
                 Else
                     Reg = New Region(Path11)
@@ -546,7 +546,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
                 Mask = Mask \ 2S
 
-                If NG.Gamme = Pression Then
+                If NG.Gamme = Classe_ATE300 Then
                     Reg = New Region(Path1)
                 Else
                     Reg = New Region(Path9)

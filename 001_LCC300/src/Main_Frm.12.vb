@@ -179,7 +179,7 @@ Partial Public Class Main_Frm
             ' HAUTE reverses the segment-to-bit mapping. Non-HAUTE maps Path1, 3, 5, 6, 4, 2, 7,
             ' 15, 10, 12, 14, 8, 13, 11, 9 to bits 14 down to 0. HAUTE uses the same list
             ' backwards, from Path9 to Path1.
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path9)
             Else
                 MyRegion = New Region(Path1)
@@ -196,7 +196,7 @@ Partial Public Class Main_Frm
             ' The halving must run even when the region was missed. Skipping one would shift every
             ' later segment onto the wrong bit.
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path11)
             Else
                 MyRegion = New Region(Path3)
@@ -208,7 +208,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path13)
             Else
                 MyRegion = New Region(Path5)
@@ -221,7 +221,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path8)
             Else
                 MyRegion = New Region(Path6)
@@ -233,7 +233,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path14)
             Else
                 MyRegion = New Region(Path4)
@@ -246,7 +246,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path12)
             Else
                 MyRegion = New Region(Path2)
@@ -259,7 +259,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path10)
             Else
                 MyRegion = New Region(Path7)
@@ -281,7 +281,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path7)
             Else
                 MyRegion = New Region(Path10)
@@ -293,7 +293,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path2)
             Else
                 MyRegion = New Region(Path12)
@@ -305,7 +305,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path4)
             Else
                 MyRegion = New Region(Path14)
@@ -317,7 +317,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path6)
             Else
                 MyRegion = New Region(Path8)
@@ -329,7 +329,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path5)
             Else
                 MyRegion = New Region(Path13)
@@ -341,7 +341,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path3)
             Else
                 MyRegion = New Region(Path11)
@@ -353,7 +353,7 @@ Partial Public Class Main_Frm
 
             MyRegion = Nothing
             Mask = Mask \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.HAUTE Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path1)
             Else
                 MyRegion = New Region(Path9)

@@ -33,7 +33,7 @@ Partial Public Class Main_Frm
 
             ' LCC_300 maps bit 14 to Path9 and the other models map it to Path1. Bit 0 is the
             ' mirror, Path1 for LCC_300 and Path9 otherwise.
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path9)
             Else
                 Reg = New Region(Path1)
@@ -58,7 +58,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'petit a
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path11)
             Else
                 Reg = New Region(Path3)
@@ -74,7 +74,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point du mil
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path13)
             Else
                 Reg = New Region(Path5)
@@ -90,7 +90,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point droit
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path8)
             Else
                 Reg = New Region(Path6)
@@ -106,7 +106,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point haut
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path14)
             Else
                 Reg = New Region(Path4)
@@ -122,7 +122,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point central haut
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path12)
             Else
                 Reg = New Region(Path2)
@@ -138,7 +138,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point central bas
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path10)
             Else
                 Reg = New Region(Path7)
@@ -167,7 +167,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'petit b
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path7)
             Else
                 Reg = New Region(Path10)
@@ -183,7 +183,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point centre droit
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path2)
             Else
                 Reg = New Region(Path12)
@@ -199,7 +199,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point bas droit
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path4)
             Else
                 Reg = New Region(Path14)
@@ -215,7 +215,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point centre a droite
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path6)
             Else
                 Reg = New Region(Path8)
@@ -231,7 +231,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point haut droit
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path5)
             Else
                 Reg = New Region(Path13)
@@ -247,7 +247,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'petit c
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path3)
             Else
                 Reg = New Region(Path11)
@@ -263,7 +263,7 @@ Partial Public Class Main_Frm
             Reg = Nothing
             Bit = Bit \ 2 'point centre gauche
 
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.LCC_300 Then
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path1)
             Else
                 Reg = New Region(Path9)

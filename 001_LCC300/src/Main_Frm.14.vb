@@ -37,7 +37,7 @@ Partial Public Class Main_Frm
 
             ' DI2 models number the segments in mirror order. Bit k uses the path that bit 14 - k
             ' uses on other models, for example bit 14 is Path9 here and Path1 otherwise.
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path9)
                 If Reg.IsVisible(e.X, e.Y) Then
                     ' If the bit is set, the mask 32767 - RZ clears it and also drops anything
@@ -59,7 +59,7 @@ Partial Public Class Main_Frm
 
             RZ = RZ \ 2
 
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path11)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -79,7 +79,7 @@ Partial Public Class Main_Frm
 
             RZ = RZ \ 2
 
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path13)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -100,7 +100,7 @@ Partial Public Class Main_Frm
 
             RZ = RZ \ 2
 
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path8)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -121,7 +121,7 @@ Partial Public Class Main_Frm
 
             RZ = RZ \ 2
 
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path14)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -139,7 +139,7 @@ Partial Public Class Main_Frm
             End If
 
             RZ = RZ \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path12)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -159,7 +159,7 @@ Partial Public Class Main_Frm
 
             RZ = RZ \ 2
 
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 
                 Dim Reg As New System.Drawing.Region(Path10)
                 If Reg.IsVisible(e.X, e.Y) Then
@@ -191,7 +191,7 @@ Partial Public Class Main_Frm
 
             ' From bit 6 down, the DI2 and other branches reuse the paths of bits 8 to 14 in
             ' swapped roles, completing the mirror.
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 
                 Dim Reg As New System.Drawing.Region(Path7)
                 If Reg.IsVisible(e.X, e.Y) Then
@@ -209,7 +209,7 @@ Partial Public Class Main_Frm
             End If
 
             RZ = RZ \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path2)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -225,7 +225,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
             End If
             RZ = RZ \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path4)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -241,7 +241,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
             End If
             RZ = RZ \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path6)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -257,7 +257,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
             End If
             RZ = RZ \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path5)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -273,7 +273,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
             End If
             RZ = RZ \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path3)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
@@ -289,7 +289,7 @@ Partial Public Class Main_Frm
                 Reg = Nothing
             End If
             RZ = RZ \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.DI2 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path1)
                 If Reg.IsVisible(e.X, e.Y) Then
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ

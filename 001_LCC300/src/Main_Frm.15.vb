@@ -38,7 +38,7 @@ Partial Public Class Main_Frm
                 ' 1,3,5,6,4,2,7,15,10,12,14,8,13,11,9). Bit k on a 300C therefore belongs to the
                 ' segment that gives bit 14-k elsewhere. Any change to one list must be mirrored
                 ' in the other.
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path9)
                 Else
                     MyRegion = New Region(Path1)
@@ -61,7 +61,7 @@ Partial Public Class Main_Frm
                 MyRegion = Nothing
                 ' Integer division keeps j a single power of two: 16384, 8192, ... , 1.
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path11)
                 Else
                     MyRegion = New Region(Path3)
@@ -76,7 +76,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path13)
                 Else
                     MyRegion = New Region(Path5)
@@ -91,7 +91,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path8)
                 Else
                     MyRegion = New Region(Path6)
@@ -106,7 +106,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path14)
                 Else
                     MyRegion = New Region(Path4)
@@ -121,7 +121,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path12)
                 Else
                     MyRegion = New Region(Path2)
@@ -136,7 +136,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path10)
                 Else
                     MyRegion = New Region(Path7)
@@ -167,7 +167,7 @@ Partial Public Class Main_Frm
                 j = j \ 2
                 ' From here on each path pairs with the bit that mirrors its first-half use, for
                 ' example Path7 at bit 6 on a 300C and bit 8 elsewhere.
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path7)
                 Else
                     MyRegion = New Region(Path10)
@@ -182,7 +182,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path2)
                 Else
                     MyRegion = New Region(Path12)
@@ -197,7 +197,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path4)
                 Else
                     MyRegion = New Region(Path14)
@@ -212,7 +212,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path6)
                 Else
                     MyRegion = New Region(Path8)
@@ -227,7 +227,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path5)
                 Else
                     MyRegion = New Region(Path13)
@@ -242,7 +242,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path3)
                 Else
                     MyRegion = New Region(Path11)
@@ -257,7 +257,7 @@ Partial Public Class Main_Frm
                 End If
                 MyRegion = Nothing
                 j = j \ 2
-                If NG.Gamme = Classe_300.Struct_Gamme.Struct300C Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     MyRegion = New Region(Path1)
                 Else
                     MyRegion = New Region(Path9)

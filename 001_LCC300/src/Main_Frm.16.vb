@@ -153,7 +153,7 @@ Partial Public Class Main_Frm
             ' SICF_300 takes the paths in the order 9, 11, 13, 8, 14, 12, 10, 15, 7, 2, 4, 6, 5,
             ' 3, 1, and every other range uses 1, 3, 5, 6, 4, 2, 7, 15, 10, 12, 14, 8, 13, 11, 9.
             ' Swapping a path in one branch moves that segment to another bit for that range only.
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path9)
             Else
                 MyRegion = New Region(Path1)
@@ -174,7 +174,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path11)
             Else
                 MyRegion = New Region(Path3)
@@ -189,7 +189,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path13)
             Else
                 MyRegion = New Region(Path5)
@@ -204,7 +204,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path8)
             Else
                 MyRegion = New Region(Path6)
@@ -219,7 +219,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path14)
             Else
                 MyRegion = New Region(Path4)
@@ -234,7 +234,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path12)
             Else
                 MyRegion = New Region(Path2)
@@ -249,7 +249,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path10)
             Else
                 MyRegion = New Region(Path7)
@@ -276,7 +276,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path7)
             Else
                 MyRegion = New Region(Path10)
@@ -291,7 +291,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path2)
             Else
                 MyRegion = New Region(Path12)
@@ -306,7 +306,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path4)
             Else
                 MyRegion = New Region(Path14)
@@ -321,7 +321,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path6)
             Else
                 MyRegion = New Region(Path8)
@@ -336,7 +336,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path5)
             Else
                 MyRegion = New Region(Path13)
@@ -351,7 +351,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path3)
             Else
                 MyRegion = New Region(Path11)
@@ -366,7 +366,7 @@ Partial Public Class Main_Frm
             End If
             MyRegion = Nothing
             Bit = Bit \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.SICF_300 Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path1)
             Else
                 MyRegion = New Region(Path9)

@@ -42,7 +42,7 @@ Partial Public Class Main_Frm
                 Dim IndexLCD As Long = Code(Val(sender.Tag) - 1000)
 
                 Dim Zone As Region
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path9)
                 Else
                     Zone = New Region(Path1)
@@ -70,7 +70,7 @@ Partial Public Class Main_Frm
                 ' Each test reads the IndexLCD already updated by the tests before it. The bits
                 ' never overlap, so one toggle cannot change another zone's result. A point inside
                 ' two overlapping paths toggles both bits.
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path11)
                 Else
                     Zone = New Region(Path3)
@@ -89,7 +89,7 @@ Partial Public Class Main_Frm
 
                 '--------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path13)
                 Else
                     Zone = New Region(Path5)
@@ -106,7 +106,7 @@ Partial Public Class Main_Frm
 
                 '--------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path8)
                 Else
                     Zone = New Region(Path6)
@@ -123,7 +123,7 @@ Partial Public Class Main_Frm
 
                 '--------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path14)
                 Else
                     Zone = New Region(Path4)
@@ -140,7 +140,7 @@ Partial Public Class Main_Frm
 
                 '--------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path12)
                 Else
                     Zone = New Region(Path2)
@@ -157,7 +157,7 @@ Partial Public Class Main_Frm
 
                 '--------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path10)
                 Else
                     Zone = New Region(Path7)
@@ -186,7 +186,7 @@ Partial Public Class Main_Frm
                 Zone = Nothing
                 '-------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path7)
                 Else
                     Zone = New Region(Path10)
@@ -203,7 +203,7 @@ Partial Public Class Main_Frm
 
                 '-------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path2)
                 Else
                     Zone = New Region(Path12)
@@ -220,7 +220,7 @@ Partial Public Class Main_Frm
 
                 '-------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path4)
                 Else
                     Zone = New Region(Path14)
@@ -237,7 +237,7 @@ Partial Public Class Main_Frm
 
                 '-------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path6)
                 Else
                     Zone = New Region(Path8)
@@ -254,7 +254,7 @@ Partial Public Class Main_Frm
 
                 '-------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path5)
                 Else
                     Zone = New Region(Path13)
@@ -271,7 +271,7 @@ Partial Public Class Main_Frm
 
                 '-------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path3)
                 Else
                     Zone = New Region(Path11)
@@ -288,7 +288,7 @@ Partial Public Class Main_Frm
 
                 '-------------------------------------------------------------
                 Bitmask = Bitmask \ 2
-                If (NG.Gamme = Classe_300.Struct_Gamme.NG900) Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
                     Zone = New Region(Path1)
                 Else
                     Zone = New Region(Path9)

@@ -41,7 +41,7 @@ Partial Public Class Main_Frm
 
                 ' For AP208 the path order is the exact reverse of the other ranges. Bit 14 is
                 ' Path9 there and Path1 otherwise, and bit 0 is Path1 there and Path9 otherwise.
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path9)
                 Else
                     _Quad = New Region(Path1)
@@ -71,7 +71,7 @@ Partial Public Class Main_Frm
                 ' Move to the next lower bit for the next outline.
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path11)
                 Else
                     _Quad = New Region(Path3)
@@ -93,7 +93,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path13)
                 Else
                     _Quad = New Region(Path5)
@@ -115,7 +115,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path8)
                 Else
                     _Quad = New Region(Path6)
@@ -137,7 +137,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path14)
                 Else
                     _Quad = New Region(Path4)
@@ -159,7 +159,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path12)
                 Else
                     _Quad = New Region(Path2)
@@ -181,7 +181,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path10)
                 Else
                     _Quad = New Region(Path7)
@@ -223,7 +223,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path7)
                 Else
                     _Quad = New Region(Path10)
@@ -245,7 +245,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path2)
                 Else
                     _Quad = New Region(Path12)
@@ -267,7 +267,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path4)
                 Else
                     _Quad = New Region(Path14)
@@ -289,7 +289,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path6)
                 Else
                     _Quad = New Region(Path8)
@@ -311,7 +311,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path5)
                 Else
                     _Quad = New Region(Path13)
@@ -333,7 +333,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path3)
                 Else
                     _Quad = New Region(Path11)
@@ -355,7 +355,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                If NG.Gamme = Classe_300.Struct_Gamme.AP208 Then
+                If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path1)
                 Else
                     _Quad = New Region(Path9)

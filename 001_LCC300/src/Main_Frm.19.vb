@@ -39,7 +39,7 @@ Partial Public Class Main_Frm
 				' For the NG2011 range, the segments are read in the reverse path order of other
 				' ranges. Path9 takes bit 14 here and bit 0 otherwise, and Path15 keeps bit 7 in
 				' both, so a change to one order must be mirrored in the other.
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path9)
 				Else
 					Region = New Drawing.Region(Path1)
@@ -63,7 +63,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path11)
 				Else
 					Region = New Drawing.Region(Path3)
@@ -79,7 +79,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path13)
 				Else
 					Region = New Drawing.Region(Path5)
@@ -95,7 +95,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path8)
 				Else
 					Region = New Drawing.Region(Path6)
@@ -111,7 +111,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path14)
 				Else
 					Region = New Drawing.Region(Path4)
@@ -127,7 +127,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path12)
 				Else
 					Region = New Drawing.Region(Path2)
@@ -143,7 +143,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path10)
 				Else
 					Region = New Drawing.Region(Path7)
@@ -173,7 +173,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path7)
 				Else
 					Region = New Drawing.Region(Path10)
@@ -189,7 +189,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path2)
 				Else
 					Region = New Drawing.Region(Path12)
@@ -205,7 +205,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path4)
 				Else
 					Region = New Drawing.Region(Path14)
@@ -221,7 +221,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path6)
 				Else
 					Region = New Drawing.Region(Path8)
@@ -237,7 +237,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path5)
 				Else
 					Region = New Drawing.Region(Path13)
@@ -253,7 +253,7 @@ Partial Public Class Main_Frm
 				Region = Nothing
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path3)
 				Else
 					Region = New Drawing.Region(Path11)
@@ -270,7 +270,7 @@ Partial Public Class Main_Frm
 
 
 				Puissance = Puissance \ 2
-				If NG.Gamme = Classe_300.Struct_Gamme.NG2011 Then
+				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 					Region = New Drawing.Region(Path1)
 				Else
 					Region = New Drawing.Region(Path9)

@@ -38,7 +38,7 @@ Partial Public Class Main_Frm
             changement = Code(Val(sender.Tag) - 1000)
             ' KH300 uses the mirrored path order, the exact reverse of the other order. Bit 14
             ' maps to Path9 instead of Path1, and bit 0 maps to Path1 instead of Path9.
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path9) Else Region1 = New System.Drawing.Region(Path1)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path9) Else Region1 = New System.Drawing.Region(Path1)
             If Region1.IsVisible(e.X, e.Y) Then
                 ' The test uses cabrio but the change uses a literal power. Both must name the
                 ' same bit, or a click sets one bit and clears another.
@@ -58,7 +58,7 @@ Partial Public Class Main_Frm
 
             ' Integer halving, so cabrio goes 8192, 4096 and so on, down to 1 for bit 0.
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path11) Else Region1 = New System.Drawing.Region(Path3)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path11) Else Region1 = New System.Drawing.Region(Path3)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 13)
@@ -70,7 +70,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path13) Else Region1 = New System.Drawing.Region(Path5)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path13) Else Region1 = New System.Drawing.Region(Path5)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 12)
@@ -82,7 +82,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path8) Else Region1 = New System.Drawing.Region(Path6)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path8) Else Region1 = New System.Drawing.Region(Path6)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 11)
@@ -94,7 +94,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path14) Else Region1 = New System.Drawing.Region(Path4)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path14) Else Region1 = New System.Drawing.Region(Path4)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 10)
@@ -106,7 +106,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path12) Else Region1 = New System.Drawing.Region(Path2)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path12) Else Region1 = New System.Drawing.Region(Path2)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 9)
@@ -118,7 +118,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path10) Else Region1 = New System.Drawing.Region(Path7)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path10) Else Region1 = New System.Drawing.Region(Path7)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 8)
@@ -143,7 +143,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path7) Else Region1 = New System.Drawing.Region(Path10)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path7) Else Region1 = New System.Drawing.Region(Path10)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 6)
@@ -155,7 +155,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path2) Else Region1 = New System.Drawing.Region(Path12)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path2) Else Region1 = New System.Drawing.Region(Path12)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 5)
@@ -167,7 +167,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path4) Else Region1 = New System.Drawing.Region(Path14)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path4) Else Region1 = New System.Drawing.Region(Path14)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 4)
@@ -179,7 +179,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path6) Else Region1 = New System.Drawing.Region(Path8)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path6) Else Region1 = New System.Drawing.Region(Path8)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 3)
@@ -191,7 +191,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path5) Else Region1 = New System.Drawing.Region(Path13)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path5) Else Region1 = New System.Drawing.Region(Path13)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 2)
@@ -203,7 +203,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path3) Else Region1 = New System.Drawing.Region(Path11)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path3) Else Region1 = New System.Drawing.Region(Path11)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 1)
@@ -215,7 +215,7 @@ Partial Public Class Main_Frm
             Region1 = Nothing
 
             cabrio = cabrio \ 2
-            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.KH300 Then Region1 = New System.Drawing.Region(Path1) Else Region1 = New System.Drawing.Region(Path9)
+            If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path1) Else Region1 = New System.Drawing.Region(Path9)
             If Region1.IsVisible(e.X, e.Y) Then
                 If (changement And cabrio) = cabrio Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 0)

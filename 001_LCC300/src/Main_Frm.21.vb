@@ -34,7 +34,7 @@ Partial Public Class Main_Frm
             Dim Valeur As Long = Code(Val(sender.Tag) - 1000)
 
             '--------------------------------------------------------------------------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path9)
             Else
                 R = New Region(Path1)
@@ -59,7 +59,7 @@ Partial Public Class Main_Frm
             ' down to 1.
             k = k \ 2
             '-----------------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path11)
             Else
                 R = New Region(Path3)
@@ -75,7 +75,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path13)
             Else
                 R = New Region(Path5)
@@ -91,7 +91,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path8)
             Else
                 R = New Region(Path6)
@@ -108,7 +108,7 @@ Partial Public Class Main_Frm
             k = k \ 2
 
             '-----------------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path14)
             Else
                 R = New Region(Path4)
@@ -124,7 +124,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path12)
             Else
                 R = New Region(Path2)
@@ -140,7 +140,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path10)
             Else
                 R = New Region(Path7)
@@ -168,7 +168,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path7)
             Else
                 R = New Region(Path10)
@@ -184,7 +184,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path2)
             Else
                 R = New Region(Path12)
@@ -200,7 +200,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path4)
             Else
                 R = New Region(Path14)
@@ -216,7 +216,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path6)
             Else
                 R = New Region(Path8)
@@ -232,7 +232,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path5)
             Else
                 R = New Region(Path13)
@@ -248,7 +248,7 @@ Partial Public Class Main_Frm
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path3)
             Else
                 R = New Region(Path11)
@@ -265,7 +265,7 @@ Partial Public Class Main_Frm
             ' k is 1 here. This is the last of the 15 bits.
             k = k \ 2
             '-----------------------------------------------
-            If NG.Gamme = Classe_300.Struct_Gamme.LCC_15S Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 R = New Region(Path1)
             Else
                 R = New Region(Path9)

@@ -31,7 +31,7 @@ Partial Public Class Main_Frm
             ' The two ranges walk the same fifteen outlines in opposite order, so each bit lands
             ' on the mirrored segment. Path9 gets bit &H4000 in the NG range and bit 1 otherwise.
             ' Keep both lists reversed if a segment is added or moved.
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path9)
             Else
                 Region = New Region(Path1)
@@ -53,7 +53,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path11)
             Else
                 Region = New Region(Path3)
@@ -69,7 +69,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path13)
             Else
                 Region = New Region(Path5)
@@ -85,7 +85,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path8)
             Else
                 Region = New Region(Path6)
@@ -101,7 +101,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path14)
             Else
                 Region = New Region(Path4)
@@ -117,7 +117,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path12)
             Else
                 Region = New Region(Path2)
@@ -133,7 +133,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path10)
             Else
                 Region = New Region(Path7)
@@ -163,7 +163,7 @@ Partial Public Class Main_Frm
 
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path7)
             Else
                 Region = New Region(Path10)
@@ -179,7 +179,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path2)
             Else
                 Region = New Region(Path12)
@@ -195,7 +195,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path4)
             Else
                 Region = New Region(Path14)
@@ -211,7 +211,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path6)
             Else
                 Region = New Region(Path8)
@@ -227,7 +227,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path5)
             Else
                 Region = New Region(Path13)
@@ -243,7 +243,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path3)
             Else
                 Region = New Region(Path11)
@@ -259,7 +259,7 @@ Partial Public Class Main_Frm
             Region = Nothing
 
             p = p \ 2
-            If NG.Gamme = Classe_300.Struct_Gamme.NG Then
+            If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path1)
             Else
                 Region = New Region(Path9)

@@ -158,7 +158,7 @@ Partial Public Class Main_Frm
                 LabelOptions.Text = ""
                 ' Option1 is listed only for the AT140, AT240 and AT340 ranges, and only when
                 ' Afficheur is set.
-                If (NG.Gamme = Classe_300.Struct_Gamme.AT140 Or NG.Gamme = Classe_300.Struct_Gamme.AT240 Or NG.Gamme = Classe_300.Struct_Gamme.AT340) AndAlso NG.Afficheur = True Then
+                If (NG.Gamme = Classe_300.Struct_Gamme.Classe_200 Or NG.Gamme = Classe_300.Struct_Gamme.Classe_300 Or NG.Gamme = Classe_300.Struct_Gamme.Classe_Etalon) AndAlso NG.Afficheur = True Then
                     LabelOptions.Text &= CStr(Resource.GetObject("Txt_Frm_Option1")) & vbCrLf
                 End If
                 If NG.Modbus = True Then

@@ -71,7 +71,7 @@ Partial Public Class Main_Frm
             Catch ex As Exception
             End Try
 
-            If NG.Capteur(i).mode = typ_Mode.Mode_BAS_NIV Then
+            If NG.Capteur(i).mode = typ_Mode.None Then
                 b = False
                 obj.visible = False
             Else

@@ -363,7 +363,7 @@ Partial Public Class Main_Frm
             GB410.Tag = "410"
             GB411.Tag = "411"
             ' Range 9 limited to 220 V drops codes 412 to 421, but it still gets 1402 below.
-            If NG.Gamme = Struct_Gamme.Gamme9 And NG.Only220V = True Then
+            If NG.Gamme = Struct_Gamme.Classe_CPA_THA And NG.Only220V = True Then
                 GB412.Tag = ""
                 GB413.Tag = ""
                 GB414.Tag = ""
@@ -390,7 +390,7 @@ Partial Public Class Main_Frm
             ' These defaults hold unless the domain checks below replace them.
             GB500.Tag = "500" 'ETAT ALARME canal
             GB501.Tag = "501"
-            If NG.Type_Domaine = typ_Domaine.Temperature Then
+            If NG.Type_Domaine = typ_Domaine.Hygrometrie Then
                 ' This InStr has no CompareMethod, so case sensitivity follows the file's Option
                 ' Compare setting. Or on the two positions is nonzero when either text is found.
                 If InStr(NG.Designation, "TH2") Or InStr(NG.Designation, "TH3") Then
@@ -402,7 +402,7 @@ Partial Public Class Main_Frm
                 ElseIf InStr(NG.Designation, "THA") Then
                     GB501.Tag = "502"
                 End If
-            ElseIf NG.Type_Domaine = typ_Domaine.Multiparametres Then
+            ElseIf NG.Type_Domaine = typ_Domaine.Temperature Then
                 ' Multiparameter instruments move code 501 to GB500 and leave GB501 without a
                 ' code.
                 GB500.Tag = "501"
@@ -429,7 +429,7 @@ Partial Public Class Main_Frm
 
             ' TH200 and CTV210 must equal the whole designation, unlike the substring tests above.
             ' Ranges 1, 9 and 15 get 1402 whatever the designation.
-            If NG.Designation = "TH200" Or NG.Designation = "CTV210" Or NG.Gamme = Struct_Gamme.Gamme1 Or NG.Gamme = Struct_Gamme.Gamme9 Or NG.Gamme = Struct_Gamme.Gamme15 Then
+            If NG.Designation = "TH200" Or NG.Designation = "CTV210" Or NG.Gamme = Struct_Gamme.Classe_300 Or NG.Gamme = Struct_Gamme.Classe_CPA_THA Or NG.Gamme = Struct_Gamme.Classe_Etalon Then
                 GB701.Tag = "1402"
             Else
                 GB701.Tag = ""

@@ -57,7 +57,7 @@ Partial Public Class Main_Frm
                     Select Case MemoPage(I).Tag
                         Case "1"
 
-                            If NG.Gamme = Struct_Gamme.Mini_K_20 Then
+                            If NG.Gamme = Struct_Gamme.Classe_CPA_THA Then
                                 MemoPage(I).Text = Resource.GetObject("Txt_Frm_AlarmeType21")
                                 ' The resource key is stored next to the caption, under the same
                                 ' page index, so OngletAlarmes must hold at least four entries.
@@ -73,7 +73,7 @@ Partial Public Class Main_Frm
                             End If
 
                         Case "2"
-                            If NG.Gamme = Struct_Gamme.Mini_K_20 Then
+                            If NG.Gamme = Struct_Gamme.Classe_CPA_THA Then
                                 MemoPage(I).Text = Resource.GetObject("Txt_Frm_AlarmeType23")
                                 OngletAlarmes(I) = "Txt_Frm_AlarmeType23"
                                 ' When Only220V is set, the tag 2 and tag 4 pages get their
@@ -88,7 +88,7 @@ Partial Public Class Main_Frm
                             End If
 
                         Case "3"
-                            If NG.Gamme = Struct_Gamme.Mini_K_20 Then
+                            If NG.Gamme = Struct_Gamme.Classe_CPA_THA Then
                                 MemoPage(I).Text = Resource.GetObject("Txt_Frm_AlarmeType22")
                                 OngletAlarmes(I) = "Txt_Frm_AlarmeType22"
                                 MemoTabPage(1) = MemoPage(I)
@@ -99,7 +99,7 @@ Partial Public Class Main_Frm
                             End If
 
                         Case "4"
-                            If NG.Gamme = Struct_Gamme.Mini_K_20 Then
+                            If NG.Gamme = Struct_Gamme.Classe_CPA_THA Then
                                 MemoPage(I).Text = Resource.GetObject("Txt_Frm_AlarmeType24")
                                 OngletAlarmes(I) = "Txt_Frm_AlarmeType24"
                                 If NG.Only220V = False Then
@@ -150,35 +150,35 @@ Partial Public Class Main_Frm
         For I = 0 To Tab.TabPages.Count - 1
             Try
                 If Tab.TabPages(I).Name = "TabAlarme" Then
-                    If NG.Gamme = Struct_Gamme.GAMME_LCC300_PH4 Then
+                    If NG.Gamme = Struct_Gamme.Classe_200 Then
                         Tab.TabPages(I).Visible = True
                         TabAlarmes.Visible = True
                     End If
-                    If NG.Gamme = Struct_Gamme.CO Then
+                    If NG.Gamme = Struct_Gamme.Classe_300 Then
                         Tab.TabPages(I).Visible = True
                         TabAlarmes.Visible = True
                     End If
-                    If NG.Gamme = Struct_Gamme.Cl2 Then
+                    If NG.Gamme = Struct_Gamme.Classe_CPE300 Then
                         Tab.TabPages(I).Visible = True
                         TabAlarmes.Visible = True
                     End If
-                    If NG.Gamme = Struct_Gamme.GAMME_LCC300_RH Then
+                    If NG.Gamme = Struct_Gamme.Classe_ATE300 Then
                         Tab.TabPages(I).Visible = False
                         Tab.TabPages.Remove((Tab.TabPages(I)))
                     End If
-                    If NG.Gamme = Struct_Gamme.GAMME_LCC300_H20B Then
+                    If NG.Gamme = Struct_Gamme.Classe_ATT300 Then
                         Tab.TabPages(I).Visible = False
                         Tab.TabPages.Remove((Tab.TabPages(I)))
                     End If
-                    If NG.Gamme = Struct_Gamme.Mini_K_20 Then
+                    If NG.Gamme = Struct_Gamme.Classe_CPA_THA Then
                         Tab.TabPages(I).Visible = True
                         TabAlarmes.Visible = True
                     End If
-                    If NG.Gamme = Struct_Gamme.Mini_K_20T Then
+                    If NG.Gamme = Struct_Gamme.Classe_Etalon Then
                         Tab.TabPages(I).Visible = True
                         TabAlarmes.Visible = True
                     End If
-                    If NG.Gamme = Struct_Gamme.Mini_K_20Cl2 Then
+                    If NG.Gamme = Struct_Gamme.Classe_HTP Then
                         Tab.TabPages(I).Visible = True
                         TabAlarmes.Visible = True
                     End If
@@ -189,10 +189,10 @@ Partial Public Class Main_Frm
                 If Tab.TabPages(I).Name = "TabVitesse" Then
                     ' TabVitesse stays for HighSpeed with SQR, or for LowSpeed. Every other case
                     ' removes it.
-                    If NG.SQR And NG.Type_Domaine = Classe_300.typ_Domaine.HighSpeed Then
+                    If NG.SQR And NG.Type_Domaine = Classe_300.typ_Domaine.Pression Then
                         Tab.TabPages(I).Visible = True
                         TabAlarmes.Visible = True
-                    ElseIf NG.Type_Domaine = Classe_300.typ_Domaine.LowSpeed Then
+                    ElseIf NG.Type_Domaine = Classe_300.typ_Domaine.Vitesse Then
                         Tab.TabPages(I).Visible = True
                         TabAlarmes.Visible = True
                     Else
@@ -207,7 +207,7 @@ Partial Public Class Main_Frm
         ' MemoPage must hold at least ten pages. Page 9 is removed unless the domain is LowSpeed
         ' or SQR is set.
         If (Tab.TabPages.Contains(MemoPage(9))) Then
-            If Not (NG.Type_Domaine = Classe_300.typ_Domaine.LowSpeed) And NG.SQR = False Then
+            If Not (NG.Type_Domaine = Classe_300.typ_Domaine.Vitesse) And NG.SQR = False Then
                 Tab.TabPages.Remove((MemoPage(9)))
             End If
         End If
@@ -400,7 +400,7 @@ Partial Public Class Main_Frm
                 Dim Var As Long
 
                 Var = Code(position)
-                If NG.Gamme = Struct_Gamme.GAMME_LCC300_RH Then
+                If NG.Gamme = Struct_Gamme.Classe_ATE300 Then
 
                     ' 2 ^ n is a Double and is converted to Long under Option Strict Off. 2 ^ 14 =
                     ' 16384 tests bit 14. Only bits 0 to 14 are read, and any higher bits of Var

@@ -28,6 +28,24 @@ Partial Public Class Classe_300
 		Temperature = 3
 	End Enum
 
+	''' <summary>
+	''' Display code slots, counted back from the end of Capteur (Memo_LCD, Ecriture).
+	''' </summary>
+	Public Const CAL1 As Integer = 1
+	Public Const CAL2 As Integer = 2
+	Public Const CAL3 As Integer = 3
+	Public Const CAL4 As Integer = 4
+	Public Const CAL5 As Integer = 5
+	Public Const CAL6 As Integer = 6
+
+	Public Enum EnumBoutonsMsgBox
+		OKOnly = 0
+	End Enum
+
+	Public Enum EnumIconMsgBox
+		Exclamation = 48
+	End Enum
+
 #Region "Sub completes pour les Sauvegardes et Rappels sonde"
 
     ''' <summary>
