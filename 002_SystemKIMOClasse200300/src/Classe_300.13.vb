@@ -90,7 +90,12 @@ Partial Public Class Classe_300
         ' The port number is changed only while the port is closed.
         If Com.MSC.IsOpen = True Then Com.MSC.Close()
         Com.MSC.Port = ComPort
-        Com.MSC.Open()
+        ' A port that cannot be opened has no sensor behind it.
+        Try
+            Com.MSC.Open()
+        Catch Err
+            Return False
+        End Try
         ' This leaves a 50 ms pause after opening before the first exchange, and DoEvents lets
         ' pending UI messages run meanwhile.
         Threading.Thread.Sleep(50)
