@@ -1,0 +1,77 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Test helpers: calls to the program's private handlers, the transmitter stand-in behind COM1 in
+''' the working folder, and answers to the program's message boxes.
+''' </summary>
+Public Module Support
+
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Public Function CallPrivate(ByVal Target As Object, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+        Return Target.GetType().GetMethod(Name, Flags).Invoke(Target, Args)
+    End Function
+
+    Public Function GetPrivate(ByVal Target As Object, ByVal Name As String) As Object
+        Return Target.GetType().GetField(Name, Flags).GetValue(Target)
+    End Function
+
+    ''' <summary>Starts the stand-in with a family's register file behind COM1 in the working folder.</summary>
+    Public Function StartDevice(ByVal Family As String) As Transmitter.Transmitter
+        Dim Device As New Transmitter.Transmitter(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "families", Family & ".txt"))
+        Device.Start(Environment.CurrentDirectory, 1)
+        Return Device
+    End Function
+
+    ''' <summary>Sets the stored settings the program reads at start.</summary>
+    Public Sub Settings(ByVal Language As String, ByVal PopUps As String)
+        SaveSetting("KIMO", "LCC300", "Langue", Language)
+        SaveSetting("KIMO", "LCC300", "PopUps", PopUps)
+        SaveSetting("KIMO", "LCC300", "Com", "1")
+    End Sub
+
+End Module
+
+''' <summary>
+''' Answers every message box the program opens, from a timer on the test's thread, and keeps
+''' their texts. Respond gets a message's text and gives the caption of the button to press.
+''' </summary>
+Public Class Dialogs
+    Implements IDisposable
+
+    Private WithEvents Ticker As New Timer With {.Interval = 50}
+    Public ReadOnly Texts As New List(Of String)
+    Public Respond As Func(Of String, String) = Function(Text) "Yes"
+    ''' <summary>Called on each tick with the program's open forms, for its own windows.</summary>
+    Public OnForms As Action(Of List(Of Form))
+
+    Public Sub New()
+        Ticker.Start()
+    End Sub
+
+    Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
+        Dim Forms As New List(Of Form)
+        For Each F As Form In Application.OpenForms
+            Forms.Add(F)
+        Next
+        For Each F As Form In Forms
+            If F.GetType().Name = "MessageBoxForm" AndAlso F.Visible Then
+                Dim Text As String = CStr(F.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(F))
+                Texts.Add(Text)
+                Dim Wanted As String = Respond(Text)
+                Dim Buttons = F.Controls.OfType(Of Button)().ToList()
+                Dim Chosen = If(Buttons.FirstOrDefault(Function(B) B.Text.Replace("&", "") = Wanted), Buttons.First())
+                Chosen.PerformClick()
+                Return
+            End If
+        Next
+        If OnForms IsNot Nothing Then OnForms(Forms)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ticker.Dispose()
+    End Sub
+
+End Class
