@@ -10,7 +10,7 @@ dotnet build stubs/Transmitter/Transmitter.vbproj -nologo -v q
 out=001_LCC300/src/bin/Debug/net48
 mono stubs/Transmitter/bin/Debug/net48/Transmitter.exe "${1:-200_300}" "$out" 1 &
 device=$!
-trap 'kill $device 2>/dev/null; rm -f "$out/COM1"' EXIT
+trap 'kill $device 2>/dev/null; rm -f "$out/COM1"' EXIT INT TERM
 sleep 2
 cd "$out"
 if [ -n "${DISPLAY:-}" ]; then

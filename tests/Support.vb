@@ -75,3 +75,48 @@ Public Class Dialogs
     End Sub
 
 End Class
+
+''' <summary>The main window started behind a family's stand-in, without the start question.</summary>
+Public Class Session
+    Implements IDisposable
+
+    Public ReadOnly Device As Transmitter.Transmitter
+    Public ReadOnly Answers As New Dialogs
+    Public ReadOnly Window As Main_Frm
+
+    Public Sub New(ByVal Family As String)
+        Settings("1", "OFF")
+        Answers.Respond = Function(Text) "No"
+        If Family IsNot Nothing Then Device = StartDevice(Family)
+        Window = New Main_Frm()
+        Window.Show()
+        Application.DoEvents()
+        Answers.Texts.Clear()
+        Answers.Respond = Function(Text) "Yes"
+    End Sub
+
+    ''' <summary>Reads the device as Commandes &gt; Lecture does, the assistants being off.</summary>
+    Public Sub Read()
+        CallPrivate(Window, "MenuLecture_Click", Window.MenuLecture, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Lets the window's timers run for a while.</summary>
+    Public Sub Wait(ByVal Milliseconds As Integer)
+        Dim Limit = DateTime.Now.AddMilliseconds(Milliseconds)
+        Do While DateTime.Now < Limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Public Function Entry(ByVal Fct As Integer) As Struc_Fonction
+        Return Window.NG.Capteur(Window.NG.Pointeurs(Fct))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Window.Dispose()
+        Answers.Dispose()
+        If Device IsNot Nothing Then Device.Stop()
+    End Sub
+
+End Class

@@ -179,6 +179,9 @@ N_i_suis_pas_ici:
         ' whatever order TabAlarmes holds them in.
         Try
             For i = 0 To TabAlarmes.TabPages.Count - 1
+                If TabAlarmes.TabPages(i).Name = MemoPage(0).Name Then
+                    TabAlarmes.TabPages(i).Text = Resource.GetObject(OngletAlarmes(0))
+                End If
                 If TabAlarmes.TabPages(i).Name = MemoPage(1).Name Then
                     TabAlarmes.TabPages(i).Text = Resource.GetObject(OngletAlarmes(1))
                 End If
@@ -187,9 +190,6 @@ N_i_suis_pas_ici:
                 End If
                 If TabAlarmes.TabPages(i).Name = MemoPage(3).Name Then
                     TabAlarmes.TabPages(i).Text = Resource.GetObject(OngletAlarmes(3))
-                End If
-                If TabAlarmes.TabPages(i).Name = MemoPage(4).Name Then
-                    TabAlarmes.TabPages(i).Text = Resource.GetObject(OngletAlarmes(4))
                 End If
             Next
         Catch ex As Exception

@@ -63,7 +63,7 @@ Partial Public Class Main_Frm
                                 ' page index, so OngletAlarmes must hold at least four entries.
                                 OngletAlarmes(I) = "Txt_Frm_AlarmeType21"
                                 ' The slot in MemoTabPage fixes the order of the alarm tabs, and
-                                ' that order depends on the range. Mini_K_20 uses tag 1, 3, 2, 4.
+                                ' that order depends on the range. Classe_CPA_THA uses tag 1, 3, 2, 4.
                                 ' The other ranges use tag 2, 4, 1, 3.
                                 MemoTabPage(0) = MemoPage(I)
                             Else

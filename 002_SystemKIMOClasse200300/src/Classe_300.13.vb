@@ -46,8 +46,8 @@ Partial Public Class Classe_300
     End Function
 
     Private Function Combo_UniteHTP(ByRef Obj As Object, Optional ByVal Nbr As Integer = -1) As Object
-        ' Unlike Combo_Unite_EPK, this method fills the object it is given, so Obj must already
-        ' exist.
+        ' Obj is ByRef, so the caller's reference is replaced by the new ComboBox.
+        Obj = New ComboBox
         Obj.Items.Add(ReadResx("Txt_DLL_Unite_Off"))
         Obj.Items.Add("°C")
         Obj.Items.Add("°F")
