@@ -35,4 +35,47 @@ Public Class SettingsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EcritureToAnotherDeviceOrToNoneWritesNothing()
+        Using S As New Session("CPE")
+            S.Read()
+            S.Device.Stop()
+            CallPrivate(S.Window, "Ecriture")
+            Dim Other = StartDevice("HTP300")
+            Try
+                CallPrivate(S.Window, "Ecriture")
+                Assert.Equal({"No sensor", "Incompatible device"}, S.Answers.Texts)
+                Assert.DoesNotContain(Other.Commands, Function(C) C.StartsWith("W"))
+            Finally
+                Other.Stop()
+            End Try
+        End Using
+    End Sub
+
+End Class
+
+Public Class DisplayCodeTests
+
+    <Fact>
+    Public Sub ClickingASegmentTogglesItsBitAndEcritureWritesTheCodes()
+        Using S As New Session("ATE")
+            S.Read()
+            Dim F = S.Window
+            Dim Code = CType(GetPrivate(F, "Code"), Long())
+            Assert.Equal({5L, 3L}, {Code(0), Code(1)})
+            ' The top bar of the first digit is segment 1: bit 0 on the ATE300 range.
+            Dim Click As New MouseEventArgs(MouseButtons.Left, 1, CInt(F.PictureLCD1.Width * 0.55), CInt(F.PictureLCD1.Height * 0.04), 0)
+            CallPrivate(F, "PictureLCD1_MouseDown", F.PictureLCD1, Click)
+            Assert.Equal(4L, Code(0))
+            S.Wait(1000)
+            Assert.Equal(Color.Tomato, F.BpValider.BackColor)
+            CallPrivate(F, "Ecriture")
+            Assert.Empty(S.Answers.Texts)
+            Assert.Equal(4L + 65536 * 3, S.Device.Registers(2800))
+            S.Read()
+            Code = CType(GetPrivate(F, "Code"), Long())
+            Assert.Equal({4L, 3L}, {Code(0), Code(1)})
+        End Using
+    End Sub
+
 End Class

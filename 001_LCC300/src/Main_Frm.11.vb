@@ -141,7 +141,7 @@ Partial Public Class Main_Frm
 
             ' Each outline gets the "on" border colour while the cursor is inside it and the "off"
             ' colour otherwise. The order matches the click handler's bit order for ranges other
-            ' than Pression.
+            ' than ATE300.
             Reg = New Region(Path1)
             If Reg.IsVisible(e.X, e.Y) Then
                 P = New Pen(ColorBorderOn)
@@ -300,7 +300,7 @@ Partial Public Class Main_Frm
                 ' changes nothing.
                 Segments = Code(Val(sender.Tag) - 1000)
 
-                ' For Pression the path order is the exact reverse of the other ranges (9, 11, 13,
+                ' For ATE300 the path order is the exact reverse of the other ranges (9, 11, 13,
                 ' 8, 14, 12, 10, 15, 7, 2, 4, 6, 5, 3, 1 against 1, 3, 5, 6, 4, 2, 7, 15, 10, 12,
                 ' 14, 8, 13, 11, 9), so the same outline sets the mirrored bit.
                 If NG.Gamme = Classe_ATE300 Then

@@ -60,7 +60,7 @@ Public Class Protocole_200_300
     Dim Temp_String As String
     Dim Temp_UTF8 As New System.Text.UTF8Encoding
     Dim Temp_ASCII As New System.Text.ASCIIEncoding
-    Dim Trouve As Boolean = True
+    Dim Trouve As Boolean = MSC.IsOpen
     Dim TU As Integer
     Dim J As Integer
 
