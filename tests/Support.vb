@@ -51,23 +51,39 @@ Public Class Dialogs
         Ticker.Start()
     End Sub
 
+    Private Handled As New HashSet(Of Form)
+    Private Busy As Boolean
+
+    ''' <summary>
+    ''' Each answer is posted to the message loop, so that the dialog it opens runs its own loop
+    ''' outside this tick, where the next ticks answer it.
+    ''' </summary>
     Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
         Dim Forms As New List(Of Form)
         For Each F As Form In Application.OpenForms
             Forms.Add(F)
         Next
         For Each F As Form In Forms
-            If F.GetType().Name = "MessageBoxForm" AndAlso F.Visible Then
+            If F.GetType().Name = "MessageBoxForm" AndAlso F.Visible AndAlso Handled.Add(F) Then
                 Dim Text As String = CStr(F.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(F))
                 Texts.Add(Text)
                 Dim Wanted As String = Respond(Text)
                 Dim Buttons = F.Controls.OfType(Of Button)().ToList()
                 Dim Chosen = If(Buttons.FirstOrDefault(Function(B) B.Text.Replace("&", "") = Wanted), Buttons.First())
-                Chosen.PerformClick()
+                F.BeginInvoke(New MethodInvoker(AddressOf Chosen.PerformClick))
                 Return
             End If
         Next
-        If OnForms IsNot Nothing Then OnForms(Forms)
+        If OnForms IsNot Nothing AndAlso Not Busy AndAlso Forms.Count > 0 Then
+            Busy = True
+            Forms(0).BeginInvoke(New MethodInvoker(Sub()
+                                                       Try
+                                                           OnForms(Forms)
+                                                       Finally
+                                                           Busy = False
+                                                       End Try
+                                                   End Sub))
+        End If
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -120,3 +136,32 @@ Public Class Session
     End Sub
 
 End Class
+
+''' <summary>A fresh profile folder, named by the DataDir value that GetProfilsPath reads.</summary>
+Public Module Profiles
+
+    Public Function NewProfileFolder() As String
+        Dim Folder = IO.Path.Combine(IO.Path.GetTempPath(), "lcc300-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Folder)
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\KIMO\LCC300").SetValue("DataDir", Folder)
+        Return Folder
+    End Function
+
+    ''' <summary>Presses the button with this caption on the open form with this title.</summary>
+    Public Function Press(ByVal Forms As List(Of Form), ByVal Title As String, ByVal Caption As String) As Boolean
+        Dim F = Forms.FirstOrDefault(Function(X) X.Visible AndAlso X.Text = Title)
+        If F Is Nothing Then Return False
+        Descendants(F).OfType(Of Button)().First(Function(B) B.Text = Caption).PerformClick()
+        Return True
+    End Function
+
+    Public Function Descendants(ByVal Parent As Control) As List(Of Control)
+        Dim All As New List(Of Control)
+        For Each C As Control In Parent.Controls
+            All.Add(C)
+            All.AddRange(Descendants(C))
+        Next
+        Return All
+    End Function
+
+End Module

@@ -36,6 +36,7 @@ Partial Public Class Classe_300
                             MsgBox(ReadResx("Txt_DLL_ConfirmationChange"), MsgBoxStyle.SystemModal + MsgBoxStyle.Exclamation, ReadResx("Txt_Frm_DialogueError"))
                             ' Declining leaves the file untouched and returns False.
                             If MyInpubox.MyInpubox_Make(Nothing, MyResources, CStr(MyResources.GetObject("Txt_Frm_ConfirmSaveProfil")), CStr(MyResources.GetObject("Txt_DLL_Confirmation")), note) = False Then GoTo Sortie
+                            note = MyInpubox.p_STR
                             ' The scan starts again from ITEM0. It ends only when no profile
                             ' matches the current note and name, or when the user declines.
                             Continue Do
