@@ -780,7 +780,6 @@ Suite:
         Ref_Form.Enabled = True
         Ref_Form.Focus()
         Application.DoEvents()
-        Me.Dispose()
     End Sub
 
 

@@ -4,8 +4,8 @@ Imports System.Text.RegularExpressions
 ''' <summary>
 ''' Stand-in for the 200/300 transmitter, a device that is not on this machine. It makes a
 ''' pseudo-terminal, links COM&lt;n&gt; in a folder to it and answers, one reply per command, the
-''' commands that Protocole_200_300 writes: B(m), R(a), W(a,v), WE(a,v), RS(a), WS(a,v), RK(a) and
-''' WK(a,v). A write stores the value and answers it; a read answers the stored value, 0 where none
+''' commands that Protocole_200_300 writes: B(m), R(a), W(a,v), WE(a,v), RS(a), WS(a,v), RK(a),
+''' WK(a,v), and the adjustment's A(p,o) (drives output o to point p) and WA(a,v). A write stores the value and answers it; a read answers the stored value, 0 where none
 ''' was stored. Replies are the number followed by "&gt;", or "E&gt;" for a command it cannot serve.
 ''' Its registers start from a register file (address=value lines, one file per device family).
 ''' </summary>
@@ -46,6 +46,8 @@ Public Class Transmitter
     Public ReadOnly Registers As New Dictionary(Of Long, Long)
     Public ReadOnly Spi As New Dictionary(Of Long, Long)
     Public ReadOnly KiClip As New Dictionary(Of Long, Long)
+    ''' <summary>The point each analog output was last driven to (A).</summary>
+    Public ReadOnly Outputs As New Dictionary(Of Long, Long)
     ''' <summary>Every command received, in order.</summary>
     Public ReadOnly Commands As New List(Of String)
 
@@ -117,7 +119,7 @@ Public Class Transmitter
         SyncLock Commands
             Commands.Add(Command)
         End SyncLock
-        Dim M As Match = Regex.Match(Command, "^(B|R|W|WE|RS|WS|RK|WK)\((-?\d+)(?:,(-?\d+))?\)$")
+        Dim M As Match = Regex.Match(Command, "^(B|R|W|WE|RS|WS|RK|WK|A|WA)\((-?\d+)(?:,(-?\d+))?\)$")
         If Not M.Success Then Return "E"
         Dim Address As Long = CLng(M.Groups(2).Value)
         Dim HasValue As Boolean = M.Groups(3).Success
@@ -125,8 +127,14 @@ Public Class Transmitter
         Select Case M.Groups(1).Value
             Case "B"
                 Return If(HasValue, "E", CStr(Address))
+            Case "A"
+                If Not HasValue Then Return "E"
+                SyncLock Outputs
+                    Outputs(CLng(M.Groups(3).Value)) = Address
+                End SyncLock
+                Return CStr(Address)
             Case "R", "W", "WE" : Store = Registers
-            Case "RS", "WS" : Store = Spi
+            Case "RS", "WS", "WA" : Store = Spi
             Case Else : Store = KiClip
         End Select
         SyncLock Store
