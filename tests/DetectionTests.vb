@@ -41,4 +41,40 @@ Public Class DetectionTests
         Next
     End Sub
 
+    ''' <summary>Option word at 8 and full scale at &amp;HB00 give the designation (Presence_Capteur).</summary>
+    <Theory>
+    <InlineData(&H9, 0, "CP203")>
+    <InlineData(&H6, 0, "CTV210")>
+    <InlineData(&H2, 0, "CTV200")>
+    <InlineData(&H13, 0, "TT300")>
+    <InlineData(&H10, 0, "TH300")>
+    <InlineData(&H811, 250, "CP300 H")>
+    <InlineData(&HA1, 0, "HTP300")>
+    Public Sub OptionWordAndFullScaleGiveTheDesignation(ByVal OptionWord As Integer, ByVal FullScale As Integer, ByVal Designation As String)
+        Dim File = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(File, "8=" & OptionWord & vbLf & "&HB00=" & FullScale & vbLf)
+        Dim Device As New Transmitter.Transmitter(File)
+        Device.Start(Environment.CurrentDirectory, 1)
+        Try
+            Dim NG As New Classe_300
+            Assert.True(NG.Presence_Capteur(1))
+            Assert.Equal(Designation, NG.Designation)
+        Finally
+            Device.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnOptionWordOfZeroIsNoSensor()
+        Dim File = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(File, "12=16" & vbLf)
+        Dim Device As New Transmitter.Transmitter(File)
+        Device.Start(Environment.CurrentDirectory, 1)
+        Try
+            Assert.False(New Classe_300().Presence_Capteur(1))
+        Finally
+            Device.Stop()
+        End Try
+    End Sub
+
 End Class

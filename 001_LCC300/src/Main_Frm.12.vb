@@ -27,7 +27,7 @@ Partial Public Class Main_Frm
             Else
                 myPen = New Pen(ColorBorderOff)
             End If
-            ' Outlines are drawn in the same sequence as the non-HAUTE bit order in MouseDown,
+            ' Outlines are drawn in the same sequence as the non-ATE300 bit order in MouseDown,
             ' from Path1 (bit 14) down to Path9 (bit 0).
             G.DrawPath(myPen, Path1)
 
@@ -176,8 +176,8 @@ Partial Public Class Main_Frm
             ' at once, so several hits in one click build on each other.
             Offset = Code(Val(sender.Tag) - 1000)
 
-            ' HAUTE reverses the segment-to-bit mapping. Non-HAUTE maps Path1, 3, 5, 6, 4, 2, 7,
-            ' 15, 10, 12, 14, 8, 13, 11, 9 to bits 14 down to 0. HAUTE uses the same list
+            ' ATE300 reverses the segment-to-bit mapping. Non-ATE300 maps Path1, 3, 5, 6, 4, 2, 7,
+            ' 15, 10, 12, 14, 8, 13, 11, 9 to bits 14 down to 0. ATE300 uses the same list
             ' backwards, from Path9 to Path1.
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 MyRegion = New Region(Path9)

@@ -31,8 +31,8 @@ Partial Public Class Main_Frm
             Dim Reg As Region
 
 
-            ' LCC_300 maps bit 14 to Path9 and the other models map it to Path1. Bit 0 is the
-            ' mirror, Path1 for LCC_300 and Path9 otherwise.
+            ' ATE300 maps bit 14 to Path9 and the other models map it to Path1. Bit 0 is the
+            ' mirror, Path1 for ATE300 and Path9 otherwise.
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Reg = New Region(Path9)
             Else

@@ -35,7 +35,7 @@ Partial Public Class Main_Frm
             ' every earlier toggle.
             Dim Res As Long = Code(Val(sender.Tag) - 1000)
 
-            ' DI2 models number the segments in mirror order. Bit k uses the path that bit 14 - k
+            ' ATE300 models number the segments in mirror order. Bit k uses the path that bit 14 - k
             ' uses on other models, for example bit 14 is Path9 here and Path1 otherwise.
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path9)
@@ -178,7 +178,7 @@ Partial Public Class Main_Frm
 
 
             RZ = RZ \ 2
-            ' Path15 is bit 7 on every model: it is the centre of the mirror, so it needs no DI2
+            ' Path15 is bit 7 on every model: it is the centre of the mirror, so it needs no ATE300
             ' branch.
             Dim Reg1 As New System.Drawing.Region(Path15)
             If Reg1.IsVisible(e.X, e.Y) Then
@@ -189,7 +189,7 @@ Partial Public Class Main_Frm
 
             RZ = RZ \ 2
 
-            ' From bit 6 down, the DI2 and other branches reuse the paths of bits 8 to 14 in
+            ' From bit 6 down, the ATE300 and other branches reuse the paths of bits 8 to 14 in
             ' swapped roles, completing the mirror.
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 

@@ -150,7 +150,7 @@ Partial Public Class Main_Frm
             ' The digit is chosen by the picture's Tag minus 1000, so a Tag of 1003 edits Code(3).
             TempCode = Code(Val(sender.Tag) - 1000)
 
-            ' SICF_300 takes the paths in the order 9, 11, 13, 8, 14, 12, 10, 15, 7, 2, 4, 6, 5,
+            ' ATE300 takes the paths in the order 9, 11, 13, 8, 14, 12, 10, 15, 7, 2, 4, 6, 5,
             ' 3, 1, and every other range uses 1, 3, 5, 6, 4, 2, 7, 15, 10, 12, 14, 8, 13, 11, 9.
             ' Swapping a path in one branch moves that segment to another bit for that range only.
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then

@@ -33,7 +33,7 @@ Partial Public Class Main_Frm
                 objGraphics = sender.CreateGraphics()
                 ' The mask starts at bit 14 and is halved before each of the next fourteen zone
                 ' tests, ending at bit 0. Each zone owns one bit, but which path it tests depends
-                ' on the range. For NG900 the path order (9, 11, 13, 8, 14, 12, 10, 15, 7, 2, 4,
+                ' on the range. For ATE300 the path order (9, 11, 13, 8, 14, 12, 10, 15, 7, 2, 4,
                 ' 6, 5, 3, 1) is the exact reverse of the order for other ranges. Path15 sits on
                 ' &H80 in both.
                 Dim Bitmask As Long = &H4000

@@ -39,7 +39,7 @@ Partial Public Class Main_Frm
                 'Touch
                 tmp = Code(Val(sender.Tag) - 1000)
 
-                ' For AP208 the path order is the exact reverse of the other ranges. Bit 14 is
+                ' For ATE300 the path order is the exact reverse of the other ranges. Bit 14 is
                 ' Path9 there and Path1 otherwise, and bit 0 is Path1 there and Path9 otherwise.
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                     _Quad = New Region(Path9)
@@ -203,7 +203,7 @@ Partial Public Class Main_Frm
 
                 _Touch = _Touch \ 2
 
-                ' Path15 is not swapped for AP208. It holds the middle bit (128) of the mirrored
+                ' Path15 is not swapped for ATE300. It holds the middle bit (128) of the mirrored
                 ' order, so it maps to the same bit either way.
                 _Quad = New Region(Path15)
 
@@ -389,7 +389,7 @@ Partial Public Class Main_Frm
 
     ''' <summary>
     ''' Hover feedback. Each outline is drawn with the On colour if it contains the pointer and the
-    ''' Off colour if not. Paths are used as they are, with no AP208 mirroring, because nothing is
+    ''' Off colour if not. Paths are used as they are, with no ATE300 mirroring, because nothing is
     ''' stored here. There is no exception handling, so a failure in this handler propagates.
     ''' </summary>
     Private Sub PictureLCD9_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD9.MouseMove

@@ -36,7 +36,7 @@ Partial Public Class Main_Frm
 				' 1000 is the index into Code. Any other Tag makes the index out of range, and the
 				' empty Catch swallows that, so the click does nothing.
 				Dim I As Long = Code(Val(sender.Tag) - 1000)
-				' For the NG2011 range, the segments are read in the reverse path order of other
+				' For the ATE300 range, the segments are read in the reverse path order of other
 				' ranges. Path9 takes bit 14 here and bit 0 otherwise, and Path15 keeps bit 7 in
 				' both, so a change to one order must be mirrored in the other.
 				If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then

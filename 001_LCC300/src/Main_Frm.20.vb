@@ -36,7 +36,7 @@ Partial Public Class Main_Frm
             ' For example, Tag "1003" selects Code(3). A non-numeric Tag gives Val = 0 and index
             ' -1000, and the Catch below swallows the resulting exception.
             changement = Code(Val(sender.Tag) - 1000)
-            ' KH300 uses the mirrored path order, the exact reverse of the other order. Bit 14
+            ' ATE300 uses the mirrored path order, the exact reverse of the other order. Bit 14
             ' maps to Path9 instead of Path1, and bit 0 maps to Path1 instead of Path9.
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path9) Else Region1 = New System.Drawing.Region(Path1)
             If Region1.IsVisible(e.X, e.Y) Then
@@ -248,7 +248,7 @@ Partial Public Class Main_Frm
         ' designation that starts with "AT" or lacks it draws nothing.
         If NG.Designation.ToString.IndexOf("AT") > 0 Then
             Graph = sender.CreateGraphics()
-            ' Outlines follow the non-KH300 bit order for every Gamme. Only the bit mapping in
+            ' Outlines follow the non-ATE300 bit order for every Gamme. Only the bit mapping in
             ' MouseDown is mirrored, not the shapes.
             Region1 = New System.Drawing.Region(Path1)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)

@@ -13,8 +13,8 @@ Partial Public Class Main_Frm
 
     ''' <summary>
     ''' Toggles the code bit of every segment under the click, then redraws the display. Bits are
-    ''' tested from 16384 (bit 14) down to 1 (bit 0). Outside LCC_15S the order is Path1, 3, 5, 6,
-    ''' 4, 2, 7, 15, 10, 12, 14, 8, 13, 11, 9. LCC_15S uses the reverse order, so bit n there uses
+    ''' tested from 16384 (bit 14) down to 1 (bit 0). Outside ATE300 the order is Path1, 3, 5, 6,
+    ''' 4, 2, 7, 15, 10, 12, 14, 8, 13, 11, 9. ATE300 uses the reverse order, so bit n there uses
     ''' the path that bit 14-n uses otherwise.
     ''' </summary>
     Private Sub PictureLCD11_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD11.MouseDown
@@ -307,7 +307,7 @@ LabelFin:
             Dim pen As Pen
             '**************************************************************************************
             clk = sender.CreateGraphics
-            ' These paths are used as they stand, without the LCC_15S mirroring used for clicks.
+            ' These paths are used as they stand, without the ATE300 mirroring used for clicks.
             ' Only the outlines are drawn here, so the bit order does not matter.
             R = New Region(Path1)
             If R.IsVisible(e.X, e.Y) Then

@@ -29,7 +29,7 @@ Partial Public Class Main_Frm
             top = Code(Val(sender.Tag) - 1000)
 
             ' The two ranges walk the same fifteen outlines in opposite order, so each bit lands
-            ' on the mirrored segment. Path9 gets bit &H4000 in the NG range and bit 1 otherwise.
+            ' on the mirrored segment. Path9 gets bit &H4000 in the ATE300 range and bit 1 otherwise.
             ' Keep both lists reversed if a segment is added or moved.
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path9)

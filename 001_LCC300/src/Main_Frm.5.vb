@@ -156,7 +156,7 @@ Partial Public Class Main_Frm
             Try
                 Label1.Text = NG.Designation ' Display the name of the sensors
                 LabelOptions.Text = ""
-                ' Option1 is listed only for the AT140, AT240 and AT340 ranges, and only when
+                ' Option1 is listed only for ranges 0, 1 and 15, and only when
                 ' Afficheur is set.
                 If (NG.Gamme = Classe_300.Struct_Gamme.Classe_200 Or NG.Gamme = Classe_300.Struct_Gamme.Classe_300 Or NG.Gamme = Classe_300.Struct_Gamme.Classe_Etalon) AndAlso NG.Afficheur = True Then
                     LabelOptions.Text &= CStr(Resource.GetObject("Txt_Frm_Option1")) & vbCrLf

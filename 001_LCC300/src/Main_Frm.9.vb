@@ -187,7 +187,7 @@ Partial Public Class Main_Frm
             End Try
             Try
                 If Tab.TabPages(I).Name = "TabVitesse" Then
-                    ' TabVitesse stays for HighSpeed with SQR, or for LowSpeed. Every other case
+                    ' TabVitesse stays for Pression with SQR, or for Vitesse. Every other case
                     ' removes it.
                     If NG.SQR And NG.Type_Domaine = Classe_300.typ_Domaine.Pression Then
                         Tab.TabPages(I).Visible = True
@@ -204,7 +204,7 @@ Partial Public Class Main_Frm
             End Try
 
         Next
-        ' MemoPage must hold at least ten pages. Page 9 is removed unless the domain is LowSpeed
+        ' MemoPage must hold at least ten pages. Page 9 is removed unless the domain is Vitesse
         ' or SQR is set.
         If (Tab.TabPages.Contains(MemoPage(9))) Then
             If Not (NG.Type_Domaine = Classe_300.typ_Domaine.Vitesse) And NG.SQR = False Then
