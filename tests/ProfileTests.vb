@@ -133,4 +133,15 @@ Public Class ProfileTests
         Assert.Null(Left.SelectSingleNode("//ITEM4"))
     End Sub
 
+    <Fact>
+    Public Sub DeletingRenumbersPastTenProfiles()
+        Dim Folder = NewProfileFolder()
+        WriteProfiles(ProfileFile(Folder), Enumerable.Range(0, 12).Select(Function(I) "CP303 n" & I).ToArray())
+        CallPrivate(New Classe_300, "Xml_Suppress", 0, ProfileFile(Folder))
+        Dim Left As New Xml.XmlDocument
+        Left.Load(ProfileFile(Folder))
+        Assert.Equal(Enumerable.Range(1, 11).Select(Function(I) "n" & I), Enumerable.Range(0, 11).Select(Function(I) Left.SelectSingleNode("//ITEM" & I & "/NOTE").InnerText))
+        Assert.Null(Left.SelectSingleNode("//ITEM11"))
+    End Sub
+
 End Class

@@ -228,11 +228,11 @@ Partial Public Class Classe_300
         ' found in the text, so the numbers must be contiguous.
         Do
             Item += 1
-            If InStr(tampon, "ITEM" & Format(Item, "0"), CompareMethod.Text) > 0 Then
+            If InStr(tampon, "ITEM" & Format(Item, "0") & ">", CompareMethod.Text) > 0 Then
                 '- il y en a un
-                tampon = tampon.Replace("ITEM" & Format(Item, "0"), "ITEM" & Format(Item - 1, "0"))
-                If InStr(tampon, "ITEM" & Format(Item, "0"), CompareMethod.Text) > 0 Then _
-                tampon = tampon.Replace("ITEM" & Format(Item, "0"), "ITEM" & Format(Item - 1, "0"))
+                tampon = tampon.Replace("ITEM" & Format(Item, "0") & ">", "ITEM" & Format(Item - 1, "0") & ">")
+                If InStr(tampon, "ITEM" & Format(Item, "0") & ">", CompareMethod.Text) > 0 Then _
+                tampon = tampon.Replace("ITEM" & Format(Item, "0") & ">", "ITEM" & Format(Item - 1, "0") & ">")
             Else
                 '- Không còn nữa
                 Exit Do
