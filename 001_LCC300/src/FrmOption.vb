@@ -6,12 +6,10 @@ Imports System.KIMO.Classe_200_300
 Public Class FrmOption
     Private Com As Protocole_200_300
     Private lienRes As System.Resources.ResourceManager
-    Private Ref_Form As Form
 
     Public Sub New(ByVal refCom As Protocole_200_300, ByVal refRes As System.Resources.ResourceManager, ByVal frm As Form)
         Com = refCom
         lienRes = refRes
-        Ref_Form = frm
         InitializeComponent()
     End Sub
 

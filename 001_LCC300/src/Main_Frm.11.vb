@@ -37,7 +37,7 @@ Partial Public Class Main_Frm
 
                         ' The display option is listed only for ranges 0, 1 and 15. For other
                         ' ranges NG.Afficheur is not shown.
-                        If (NG.Gamme = Classe_200) Or (NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_300) Or (NG.Gamme = Classe_Etalon) Or (NG.Gamme = Classe_Etalon) Then
+                        If (NG.Gamme = Classe_200) Or (NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_300) Or (NG.Gamme = Classe_Etalon) Then
                             If NG.Afficheur Then LabelOptions.Text &= Resource.GetObject("Txt_Frm_Option1") & vbCrLf
                         End If
 
