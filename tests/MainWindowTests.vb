@@ -9,4 +9,31 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A real mouse click (xdotool) on Open a profile reaches the window that the program's own
+    ''' loop runs, as Sub Main runs it: the program reports the missing profile database.
+    ''' </summary>
+    <Fact>
+    Public Sub AMouseClickReachesTheWindowAfterStart()
+        Settings("1", "OFF")
+        NewProfileFolder()
+        Dim Texts As List(Of String) = Nothing
+        Dim Program As New Threading.Thread(Sub()
+                                                Dim F As New Main_Frm()
+                                                Dim Answers As New Dialogs With {.Respond = Function(Text) "OK"}
+                                                Texts = Answers.Texts
+                                                Answers.OnForms = Sub(Forms) If Texts.Count > 0 Then CallPrivate(F, "MenuQuitter_Click", F.MenuQuitter, EventArgs.Empty)
+                                                AddHandler F.Shown, Sub()
+                                                                        Dim P = F.BpWrite.PointToScreen(New Point(F.BpWrite.Width \ 2, F.BpWrite.Height \ 2))
+                                                                        Diagnostics.Process.Start("xdotool", "sleep 1 mousemove --sync " & P.X & " " & P.Y & " click 1")
+                                                                    End Sub
+                                                Application.Run(F)
+                                            End Sub)
+        Program.IsBackground = True
+        Program.SetApartmentState(Threading.ApartmentState.STA)
+        Program.Start()
+        Assert.True(Program.Join(60000))
+        Assert.Equal({"No profile database"}, Texts)
+    End Sub
+
 End Class

@@ -12,6 +12,9 @@ Partial Public Class Main_Frm
         MyBase.New()
 
         InitializeComponent()
+        ' InitializeComponent's Resize runs Rafraichit on the hidden form, which leaves it disabled.
+        ' Mono does not enable the window of a running main form again, so it is enabled before.
+        Me.Enabled = True
     End Sub
 
     ''' <summary>
