@@ -1,6 +1,48 @@
 Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+<Assembly: RestoreSettings>
+
+''' <summary>
+''' Puts back after each test the stored settings that the test or the program changed: the
+''' program's own settings (GetSetting) and the DataDir value of the profiles.
+''' </summary>
+Public Class RestoreSettingsAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Private Shared ReadOnly Keys() As Microsoft.Win32.RegistryKey = {Microsoft.Win32.Registry.CurrentUser, Microsoft.Win32.Registry.LocalMachine}
+    Private Shared ReadOnly Paths() As String = {"Software\VB and VBA Program Settings\KIMO\LCC300", "SOFTWARE\KIMO\LCC300"}
+    Private ReadOnly Saved As New List(Of Dictionary(Of String, Object))
+
+    Public Overrides Sub Before(ByVal Method As MethodInfo)
+        Saved.Clear()
+        For I = 0 To Keys.Length - 1
+            Dim Values As New Dictionary(Of String, Object)
+            Using K = Keys(I).OpenSubKey(Paths(I))
+                If K IsNot Nothing Then
+                    For Each Name In K.GetValueNames()
+                        Values(Name) = K.GetValue(Name)
+                    Next
+                End If
+            End Using
+            Saved.Add(Values)
+        Next
+    End Sub
+
+    Public Overrides Sub After(ByVal Method As MethodInfo)
+        For I = 0 To Keys.Length - 1
+            Using K = Keys(I).CreateSubKey(Paths(I))
+                For Each Name In K.GetValueNames().Except(Saved(I).Keys)
+                    K.DeleteValue(Name)
+                Next
+                For Each Value In Saved(I)
+                    K.SetValue(Value.Key, Value.Value)
+                Next
+            End Using
+        Next
+    End Sub
+
+End Class
 
 ''' <summary>
 ''' Test helpers: calls to the program's private handlers, the transmitter stand-in behind COM1 in
