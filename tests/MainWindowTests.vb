@@ -11,7 +11,8 @@ Public Class MainWindowTests
 
     ''' <summary>
     ''' A real mouse click (xdotool) on Open a profile reaches the window that the program's own
-    ''' loop runs, as Sub Main runs it: the program reports the missing profile database.
+    ''' loop runs, as Sub Main runs it: the program reports the missing profile database, then the
+    ''' window closes.
     ''' </summary>
     <Fact>
     Public Sub AMouseClickReachesTheWindowAfterStart()
@@ -22,7 +23,7 @@ Public Class MainWindowTests
                                                 Dim F As New Main_Frm()
                                                 Dim Answers As New Dialogs With {.Respond = Function(Text) "OK"}
                                                 Texts = Answers.Texts
-                                                Answers.OnForms = Sub(Forms) If Texts.Count > 0 Then CallPrivate(F, "MenuQuitter_Click", F.MenuQuitter, EventArgs.Empty)
+                                                AddHandler F.BpWrite.Click, Sub() F.BeginInvoke(New MethodInvoker(AddressOf F.Close))
                                                 AddHandler F.Shown, Sub()
                                                                         Dim P = F.BpWrite.PointToScreen(New Point(F.BpWrite.Width \ 2, F.BpWrite.Height \ 2))
                                                                         Diagnostics.Process.Start("xdotool", "sleep 1 mousemove --sync " & P.X & " " & P.Y & " click 1")
