@@ -62,15 +62,7 @@ Public Class LanguageMenuTests
     <Fact>
     Public Sub QuitterEndsTheProgramsMessageLoop()
         Settings("1", "OFF")
-        ' The program's own loop, on a thread of its own as Sub Main runs it.
-        Dim Program As New Threading.Thread(Sub()
-                                                Dim F As New Main_Frm()
-                                                AddHandler F.Shown, Sub() CallPrivate(F, "MenuQuitter_Click", F.MenuQuitter, EventArgs.Empty)
-                                                Application.Run(F)
-                                            End Sub)
-        Program.SetApartmentState(Threading.ApartmentState.STA)
-        Program.Start()
-        Assert.True(Program.Join(60000))
+        Assert.True(RunProgram(Sub(F) AddHandler F.Shown, Sub() CallPrivate(F, "MenuQuitter_Click", F.MenuQuitter, EventArgs.Empty)))
     End Sub
 
 End Class

@@ -19,21 +19,15 @@ Public Class MainWindowTests
         Settings("1", "OFF")
         NewProfileFolder()
         Dim Texts As List(Of String) = Nothing
-        Dim Program As New Threading.Thread(Sub()
-                                                Dim F As New Main_Frm()
-                                                Dim Answers As New Dialogs With {.Respond = Function(Text) "OK"}
-                                                Texts = Answers.Texts
-                                                AddHandler F.BpWrite.Click, Sub() F.BeginInvoke(New MethodInvoker(AddressOf F.Close))
-                                                AddHandler F.Shown, Sub()
-                                                                        Dim P = F.BpWrite.PointToScreen(New Point(F.BpWrite.Width \ 2, F.BpWrite.Height \ 2))
-                                                                        Diagnostics.Process.Start("xdotool", "sleep 1 mousemove --sync " & P.X & " " & P.Y & " click 1")
-                                                                    End Sub
-                                                Application.Run(F)
-                                            End Sub)
-        Program.IsBackground = True
-        Program.SetApartmentState(Threading.ApartmentState.STA)
-        Program.Start()
-        Assert.True(Program.Join(60000))
+        Assert.True(RunProgram(Sub(F)
+                                   Dim Answers As New Dialogs With {.Respond = Function(Text) "OK"}
+                                   Texts = Answers.Texts
+                                   AddHandler F.BpWrite.Click, Sub() F.BeginInvoke(New MethodInvoker(AddressOf F.Close))
+                                   AddHandler F.Shown, Sub()
+                                                           Dim P = F.BpWrite.PointToScreen(New Point(F.BpWrite.Width \ 2, F.BpWrite.Height \ 2))
+                                                           Diagnostics.Process.Start("xdotool", "sleep 1 mousemove --sync " & P.X & " " & P.Y & " click 1")
+                                                       End Sub
+                               End Sub))
         Assert.Equal({"No profile database"}, Texts)
     End Sub
 

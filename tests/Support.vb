@@ -67,6 +67,22 @@ Public Module Support
         Return Device
     End Function
 
+    ''' <summary>
+    ''' Runs the program's own loop on a thread of its own, as Sub Main runs it, once Setup has had
+    ''' the new window on that thread. True when the loop ended within a minute.
+    ''' </summary>
+    Public Function RunProgram(ByVal Setup As Action(Of Main_Frm)) As Boolean
+        Dim Program As New Threading.Thread(Sub()
+                                                Dim F As New Main_Frm()
+                                                Setup(F)
+                                                Application.Run(F)
+                                            End Sub)
+        Program.IsBackground = True
+        Program.SetApartmentState(Threading.ApartmentState.STA)
+        Program.Start()
+        Return Program.Join(60000)
+    End Function
+
     ''' <summary>Sets the stored settings the program reads at start.</summary>
     Public Sub Settings(ByVal Language As String, ByVal PopUps As String)
         SaveSetting("KIMO", "LCC300", "Langue", Language)
