@@ -65,6 +65,22 @@ Public Class DetectionTests
     End Sub
 
     <Fact>
+    Public Sub TheSameSensorCheckOfATHLeavesSensorMode()
+        Dim File = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(File, "8=16" & vbLf & "12=16" & vbLf)
+        Dim Device As New Transmitter.Transmitter(File)
+        Device.Start(Environment.CurrentDirectory, 1)
+        Try
+            Dim NG As New Classe_300
+            Assert.True(NG.Presence_Capteur(1))
+            Assert.True(NG.Presence_Same_Capteur(1))
+            Assert.Equal("B(0)", Device.Commands.Last(Function(C) C.StartsWith("B(")))
+        Finally
+            Device.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AnOptionWordOfZeroIsNoSensor()
         Dim File = IO.Path.GetTempFileName()
         IO.File.WriteAllText(File, "12=16" & vbLf)

@@ -35,6 +35,39 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub AdjustingTheSpeedAsksAgainForAnEntryThatIsNoNumber()
+        Using S As New Session("200_300")
+            S.Device.Registers(8) = &H2 ' CTV200: speed, range class 200
+            S.Answers.Respond = Function(Text) "OK"
+            Type(S, {"fast"}.Concat(Enumerable.Repeat("1.5", 13)).ToArray())
+            Dim Ctrl As New Ajust_Frm(S.Window, S.Window.Resource)
+            Ctrl.Show()
+            Application.DoEvents()
+            Ctrl.CheckMesure1.Checked = True
+            Ctrl.CheckMesure2.Checked = False
+            Ctrl.ButtonStart.PerformClick()
+            Assert.Equal(150L, S.Device.Registers(232))
+            Assert.Equal(150L, S.Device.Registers(280))
+            Assert.True(Ctrl.IsDisposed)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartingAnAdjustmentThatHasNoStepForTheModelLeavesAdjustmentMode()
+        Using S As New Session("200_300")
+            S.Device.Registers(8) = &H12 ' CTV310: speed, range class 300
+            Dim Ctrl As New Ajust_Frm(S.Window, S.Window.Resource)
+            Ctrl.Show()
+            Application.DoEvents()
+            Ctrl.CheckOutput1V.Checked = True
+            Ctrl.ButtonStart.PerformClick()
+            Assert.True(Ctrl.IsDisposed)
+            Assert.True(S.Window.Enabled)
+            Assert.Equal("B(0)", S.Device.Commands.Last(Function(C) C.StartsWith("B(")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MeasurementsShowEachFittedChannelWithItsDecimalsAndUnit()
         Using S As New Session("200_300")
             S.Read()

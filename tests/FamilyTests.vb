@@ -21,4 +21,24 @@ Public Class FamilyTests
         End Using
     End Sub
 
+    ''' <summary>A CPE read after an HTP300 in the same session shows the same Settings boxes as when read first.</summary>
+    <Fact>
+    Public Sub ASecondInstrumentShowsOnlyItsOwnSettings()
+        Using S As New Session(Nothing)
+            Dim Shown As New List(Of String)
+            For Each Family In {"CPE", "HTP300", "CPE"}
+                Dim Device = StartDevice(Family)
+                Try
+                    S.Read()
+                Finally
+                    Device.Stop()
+                End Try
+                S.Window.Tab.SelectedTab = S.Window.TabReglages
+                Application.DoEvents()
+                Shown.Add(String.Join("|", S.Window.TabReglages.Controls.OfType(Of GroupBox)().Where(Function(B) B.Visible).Select(Function(B) B.Name)))
+            Next
+            Assert.Equal(Shown(0), Shown(2))
+        End Using
+    End Sub
+
 End Class

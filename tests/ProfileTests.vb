@@ -69,6 +69,14 @@ Public Class ProfileTests
             Assert.Equal("CPE301 first", Saved.SelectSingleNode("//ITEM1/NAME").InnerText & " " & Saved.SelectSingleNode("//ITEM1/NOTE").InnerText)
             Assert.Equal("second", Saved.SelectSingleNode("//ITEM3/NOTE").InnerText)
             Assert.Equal("30", Saved.SelectSingleNode("//ITEM3/E405").InnerText)
+
+            ' A file whose ITEM0 is free keeps its other profiles.
+            WriteProfiles(ProfileFile(Folder), Nothing, "CP303 b")
+            Answer(S, "third")
+            CallPrivate(S.Window, "MenuSaveProfil_Click", Nothing, EventArgs.Empty)
+            Saved.Load(ProfileFile(Folder))
+            Assert.Equal("b", Saved.SelectSingleNode("//ITEM1/NOTE").InnerText)
+            Assert.Equal("third", Saved.SelectSingleNode("//ITEM0/NOTE").InnerText)
         End Using
     End Sub
 

@@ -36,6 +36,18 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub AUnitWithTheSameDecimalsKeepsTheOutputScale()
+        Using S As New Session("200_300")
+            S.Read()
+            ' Units 5 and 6 of the CP303 both show one decimal.
+            S.Entry(200).Combo.SelectedIndex = 5
+            S.Entry(301).Numerik.Value = 12.3D
+            S.Entry(200).Combo.SelectedIndex = 6
+            Assert.Equal(12.3D, S.Entry(301).Numerik.Value)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EcritureToAnotherDeviceOrToNoneWritesNothing()
         Using S As New Session("CPE")
             S.Read()

@@ -131,7 +131,7 @@ Public Class Ajust_Frm
             If Not NG.Write_KiClip(8, 0) Then Beep()
             If Not NG.Write_KiClip(9, 0) Then Beep()
             reponse = Attente(Resource.GetObject("Txt_Ajust_Stat9HR"), 9, True)
-            If reponse <> "" Then
+            If IsNumeric(reponse.Replace(desimv, desim)) Then
                 NG.Read_KiClip(129, cpt)
 
                 If Not NG.Write_KiClip(12, cpt) Then Beep()
@@ -149,13 +149,13 @@ Public Class Ajust_Frm
                     xk = xk / 10
                 End If
                 reponse = Attente(Resource.GetObject("Txt_Ajust_Temp9HR"), Format(xk, "0.0"), True)
-                If reponse <> "" Then
+                If IsNumeric(reponse.Replace(desimv, desim)) Then
                     cpt = Convert.ToSingle(reponse.Replace(desimv, desim)) * 10
                     If Not NG.Write_KiClip(14, cpt) Then Beep()
                 End If
             End If
             reponse = Attente(Resource.GetObject("Txt_Ajust_Stat75HR"), 75, True)
-            If reponse <> "" Then
+            If IsNumeric(reponse.Replace(desimv, desim)) Then
                 NG.Read_KiClip(129, cpt)
 
                 ' The 75 %HR point uses register 13 for the count and 11 for the reference,
@@ -171,7 +171,7 @@ Public Class Ajust_Frm
                     xk = xk / 10
                 End If
                 reponse = Attente(Resource.GetObject("Txt_Ajust_Temp75HR"), Format(xk, "0.0"), True)
-                If reponse <> "" Then
+                If IsNumeric(reponse.Replace(desimv, desim)) Then
                     cpt = Convert.ToSingle(reponse.Replace(desimv, desim)) * 10
                     If Not NG.Write_KiClip(14, cpt) Then Beep()
                 End If
@@ -266,9 +266,8 @@ Public Class Ajust_Frm
                         If Offsets(i) > 0 Then
                             a = Val(reponse)
                             reponse = a.ToString
-                            ' Val gives a Double. Its text form must convert back with
-                            ' Convert.ToInt32, so a whole-number reference is expected here.
-                            cpt = Convert.ToInt32(reponse)
+                            ' Val gives a Double, rounded here to a whole-number reference.
+                            cpt = Convert.ToInt32(a)
                             ' Offsets below 120 belong to the negative points (i 6 to 10). They
                             ' get 2059 at Offsets(i) + 2, and the positive points get 11. The
                             ' reference itself is always written without sign.
@@ -462,15 +461,15 @@ Suite:
 
 
                     ' The speed is stored in hundredths. Example: "0,40" or "0.40" gives 40. Only
-                    ' 0 to 2500 (0 to 25.00 m/s) is accepted.
-                    cpt = Convert.ToInt32(Convert.ToSingle(cpm) * 100)
+                    ' 0 to 2500 (0 to 25.00 m/s) is accepted; an entry that is no number gives -1.
+                    cpt = If(IsNumeric(cpm), Convert.ToInt32(Convert.ToSingle(cpm) * 100), -1)
 
                     If cpt >= 0 And cpt <= 25 * 100 Then
                         If Not NG.Write_Capteur(232 + 4 * i, cpt, True) Then Beep()
                     Else
-                        ' Decrementing i repeats the same point. This applies both to an
-                        ' out-of-range value and to Cancel, so each of the 13 points needs a valid
-                        ' entry.
+                        ' Decrementing i repeats the same point. This applies to an out-of-range
+                        ' or non-numeric value and to Cancel, so each of the 13 points needs a
+                        ' valid entry.
                         i = i - 1
                     End If
                 Else
@@ -509,9 +508,9 @@ Suite:
             NG.Send_Capteur("A(10,0)", x, True, 1000)
             OffsetV = 10000
             temp = ""
-            ' Cancel or an empty entry returns "", so the prompt repeats. A value must be entered
-            ' to leave this step.
-            While temp = ""
+            ' Cancel, an empty entry or one that is no number repeats the prompt. A number must be
+            ' entered to leave this step.
+            While Not IsNumeric(temp.Replace(reponse, desim))
                 temp = Attente(Resource.GetObject("Txt_Ajust_out1_V_1"), 0.7, True)
             End While
             temp = temp.Replace(reponse, desim)
@@ -523,7 +522,7 @@ Suite:
 
             OffsetA = 45000
             temp = ""
-            While temp = ""
+            While Not IsNumeric(temp.Replace(reponse, desim))
                 temp = Attente(Resource.GetObject("Txt_Ajust_out1_V_2"), 10.3, True)
             End While
             temp = temp.Replace(reponse, desim)
@@ -559,7 +558,7 @@ Suite:
 
 
             temp = ""
-            While temp = ""
+            While Not IsNumeric(temp.Replace(reponse, desim))
                 temp = Attente(Resource.GetObject("Txt_Ajust_out1_A_1"), 4.5, True)
             End While
             temp = temp.Replace(reponse, desim)
@@ -570,7 +569,7 @@ Suite:
             NG.Send_Capteur("A(10,1)", A, True, 1000)
             OffsetA = 45000
             temp = ""
-            While temp = ""
+            While Not IsNumeric(temp.Replace(reponse, desim))
                 temp = Attente(Resource.GetObject("Txt_Ajust_out1_A_2"), 21.1, True)
             End While
             temp = temp.Replace(reponse, desim)
@@ -603,7 +602,7 @@ Suite:
 
 
             temp = ""
-            While temp = ""
+            While Not IsNumeric(temp.Replace(reponse, desim))
                 temp = Attente(Resource.GetObject("Txt_Ajust_out2_V_1"), 0.7, True)
             End While
             temp = temp.Replace(reponse, desim)
@@ -614,7 +613,7 @@ Suite:
             NG.Send_Capteur("A(10,1)", A, True, 1000)
             OffsetA = 45000
             temp = ""
-            While temp = ""
+            While Not IsNumeric(temp.Replace(reponse, desim))
                 temp = Attente(Resource.GetObject("Txt_Ajust_out2_V_2"), 10.3, True)
             End While
             temp = temp.Replace(reponse, desim)
@@ -638,7 +637,7 @@ Suite:
 
 
             temp = ""
-            While temp = ""
+            While Not IsNumeric(temp.Replace(reponse, desim))
                 temp = Attente(Resource.GetObject("Txt_Ajust_out2_A_1"), 4.5, True)
             End While
             temp = temp.Replace(reponse, desim)
@@ -649,7 +648,7 @@ Suite:
             NG.Send_Capteur("A(10,1)", A, True, 1000)
             OffsetA = 45000
             temp = ""
-            While temp = ""
+            While Not IsNumeric(temp.Replace(reponse, desim))
                 temp = Attente(Resource.GetObject("Txt_Ajust_out2_A_2"), 21.1, True)
             End While
             temp = temp.Replace(reponse, desim)
@@ -710,7 +709,7 @@ Suite:
                     Ajuste_Pression_200(x + 1)
                     ' Each branch ends in Ajuste_Sortie_Analogic or Ajustage_ATT_ATE. Both call
                     ' Fin_Ajustage, which returns the device to normal mode and disposes this
-                    ' form, so they must stay the last step.
+                    ' form, so they must stay the last step. Without a branch it is called below.
                     Ajuste_Sortie_Analogic()
                 ElseIf CStr(Type) Like CStr(0) Then 'Ki-Clip 
                     Ajuste_KiClip()
@@ -748,6 +747,8 @@ Suite:
                 Ajustage_ATT_ATE()
             End If
         End If
+        ' A failed read, or a model with no branch above, still leaves adjustment mode.
+        If Not Me.IsDisposed Then Fin_Ajustage()
 
     End Sub
 

@@ -131,9 +131,8 @@ Partial Public Class Main_Frm
 
         Show_or_Not()
 
-        ' IndexOf returns 0 for a designation that starts with "AT". Hover highlighting runs only
-        ' when "AT" appears after the first character.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' Hover highlighting runs only for a designation that contains "AT", such as ATE300.
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
 
             ' Outlines are drawn straight onto the control, so the next repaint of the picture
             ' replaces them.
@@ -149,6 +148,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path1)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path3)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -157,6 +158,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path3)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path5)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -165,6 +168,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path5)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path6)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -173,6 +178,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path6)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path4)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -181,6 +188,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path4)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path2)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -189,6 +198,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path2)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path7)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -197,6 +208,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path7)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path15)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -205,6 +218,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path15)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path10)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -213,6 +228,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path10)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path12)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -221,6 +238,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path12)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path14)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -229,6 +248,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path14)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path8)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -237,6 +258,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path8)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path13)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -245,6 +268,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path13)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path11)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -253,6 +278,8 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path11)
+            P.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path9)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -261,6 +288,9 @@ Partial Public Class Main_Frm
                 P = New Pen(ColorBorderOff)
             End If
             G.DrawPath(P, Path9)
+            P.Dispose()
+            Reg.Dispose()
+            G.Dispose()
 
             Rafraichit_LCD(PictureLCD2)
             Rafraichit_LCD(PictureLCD3)
@@ -324,6 +354,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -341,6 +372,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -358,6 +390,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -375,6 +408,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -392,6 +426,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -409,6 +444,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -426,6 +462,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -441,6 +478,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -458,6 +496,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -475,6 +514,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -492,6 +532,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -509,6 +550,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -526,6 +568,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -543,6 +586,7 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
                 Mask = Mask \ 2S
 
@@ -560,7 +604,9 @@ Partial Public Class Main_Frm
                     Code(Val(sender.Tag) - 1000) = Segments
                 End If
 
+                Reg.Dispose()
                 Reg = Nothing
+                G.Dispose()
 
                 ' Only the clicked picture is redrawn here. The hover handler redraws the other
                 ' three displays.

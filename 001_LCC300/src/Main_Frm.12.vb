@@ -12,9 +12,8 @@ Partial Public Class Main_Frm
     ''' </summary>
     Private Sub PictureLCD2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD2.MouseMove
         Show_or_Not() ' Vérifie si une foctionalité est activé ou déactivé
-        ' Outlines are drawn only when "AT" occurs in Designation after its first character. A
-        ' Designation that begins with "AT", or lacks it, gets no outlines.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' Outlines are drawn only when Designation contains "AT", such as ATE300.
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
             ' Drawing goes straight onto the control, so the outlines last only until the control
             ' next repaints. That is why they are redrawn on every mouse move.
             Dim G As Graphics = sender.CreateGraphics
@@ -30,6 +29,8 @@ Partial Public Class Main_Frm
             ' Outlines are drawn in the same sequence as the non-ATE300 bit order in MouseDown,
             ' from Path1 (bit 14) down to Path9 (bit 0).
             G.DrawPath(myPen, Path1)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path3)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -38,6 +39,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path3)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path5)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -46,6 +49,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path5)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path6)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -54,6 +59,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path6)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path4)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -62,6 +69,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path4)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path2)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -70,6 +79,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path2)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path7)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -78,6 +89,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path7)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path15)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -86,6 +99,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path15)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path10)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -94,6 +109,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path10)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path12)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -102,6 +119,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path12)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path14)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -110,6 +129,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path14)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path8)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -118,6 +139,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path8)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path13)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -126,6 +149,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path13)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path11)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -134,6 +159,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path11)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path9)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -142,6 +169,9 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path9)
+            myPen.Dispose()
+            MyRegion.Dispose()
+            G.Dispose()
 
             Call Rafraichit_LCD(Me.PictureLCD1)
             Call Rafraichit_LCD(Me.PictureLCD3)
@@ -192,6 +222,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             ' The halving must run even when the region was missed. Skipping one would shift every
             ' later segment onto the wrong bit.
@@ -206,6 +237,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -219,6 +251,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -231,6 +264,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -244,6 +278,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -257,6 +292,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -269,6 +305,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             ' Path15 sits at bit 7, the middle of the mirrored order, so it maps to the same bit
@@ -279,6 +316,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -291,6 +329,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -303,6 +342,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -315,6 +355,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -327,6 +368,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -339,6 +381,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -351,6 +394,7 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
             Mask = Mask \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -363,7 +407,9 @@ Partial Public Class Main_Frm
                 Code(Val(sender.Tag) - 1000) = Offset
             End If
 
+            MyRegion.Dispose()
             MyRegion = Nothing
+            G.Dispose()
 
             ' Only the clicked display is refreshed here, since only its Code entry changed. The
             ' other displays are refreshed by the MouseMove handlers.
@@ -378,8 +424,8 @@ Partial Public Class Main_Frm
     ''' </summary>
     Private Sub PictureLCD3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD3.MouseMove
         Show_or_Not() ' Vérifie si une foctionalité est activé ou déactivé
-        ' As for PictureLCD2, outlines need "AT" after the first character of Designation.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' As for PictureLCD2, outlines need "AT" in Designation.
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
             Dim G As Graphics = sender.CreateGraphics
             Dim myPen As Pen
             Dim MyRegion As New Region(Path1)
@@ -389,6 +435,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path1)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path3)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -397,6 +445,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path3)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path5)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -405,6 +455,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path5)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path6)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -413,6 +465,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path6)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path4)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -421,6 +475,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path4)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path2)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -429,6 +485,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path2)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path7)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -437,6 +495,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path7)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path15)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -445,6 +505,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path15)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path10)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -453,6 +515,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path10)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path12)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -461,6 +525,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path12)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path14)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -469,6 +535,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path14)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path8)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -477,6 +545,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path8)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path13)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -485,6 +555,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path13)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path11)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -493,6 +565,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path11)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
             MyRegion = New Region(Path9)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
@@ -501,6 +575,9 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             G.DrawPath(myPen, Path9)
+            myPen.Dispose()
+            MyRegion.Dispose()
+            G.Dispose()
 
             ' The other three displays get Rafraichit_LCD after each move over this one.
             Call Rafraichit_LCD(Me.PictureLCD1)

@@ -55,6 +55,7 @@ Partial Public Class Main_Frm
                 ' updated value.
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'petit a
 
@@ -71,6 +72,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point du mil
 
@@ -87,6 +89,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point droit
 
@@ -103,6 +106,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point haut
 
@@ -119,6 +123,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point central haut
 
@@ -135,6 +140,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point central bas
 
@@ -151,6 +157,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point decimal
 
@@ -164,6 +171,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'petit b
 
@@ -180,6 +188,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point centre droit
 
@@ -196,6 +205,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point bas droit
 
@@ -212,6 +222,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point centre a droite
 
@@ -228,6 +239,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point haut droit
 
@@ -244,6 +256,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'petit c
 
@@ -260,6 +273,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
             Bit = Bit \ 2 'point centre gauche
 
@@ -276,7 +290,9 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            Reg.Dispose()
             Reg = Nothing
+            NewGraph.Dispose()
 
 
             ' Redrawn once after all 15 tests, so several toggles from one click show together.
@@ -292,9 +308,9 @@ Partial Public Class Main_Frm
     Private Sub PictureLCD4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD4.MouseMove
 
         Show_or_Not()
-        ' IndexOf must be above 0, so "AT" at the very start of the designation does not enable
-        ' highlighting. An empty designation gives -1 and skips it.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' A designation containing "AT", such as ATE300, enables highlighting. An empty
+        ' designation gives -1 and skips it.
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
 
             Dim NewGraph As Graphics
 
@@ -313,6 +329,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path1)
+            BorderGraph.Dispose()
+            Reg.Dispose()
             Reg = New Region(Path3)
 
             If Reg.IsVisible(e.X, e.Y) Then
@@ -321,6 +339,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path3)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path5)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -329,6 +349,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path5)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path6)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -337,6 +359,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path6)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path4)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -345,6 +369,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path4)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path2)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -353,6 +379,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path2)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path7)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -361,6 +389,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path7)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path15)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -369,6 +399,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path15)
+            BorderGraph.Dispose()
+            Reg.Dispose()
             Reg = New Region(Path10)
 
             If Reg.IsVisible(e.X, e.Y) Then
@@ -377,6 +409,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path10)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path12)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -385,6 +419,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path12)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path14)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -393,6 +429,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path14)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path8)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -401,6 +439,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path8)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path13)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -409,6 +449,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path13)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path11)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -417,6 +459,8 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path11)
+            BorderGraph.Dispose()
+            Reg.Dispose()
 
             Reg = New Region(Path9)
             If Reg.IsVisible(e.X, e.Y) Then
@@ -425,6 +469,9 @@ Partial Public Class Main_Frm
                 BorderGraph = New Pen(ColorBorderOff)
             End If
             NewGraph.DrawPath(BorderGraph, Path9)
+            BorderGraph.Dispose()
+            Reg.Dispose()
+            NewGraph.Dispose()
 
             ' After the outlines on this box, the three digit boxes are redrawn from Code.
             Rafraichit_LCD(PictureLCD1)

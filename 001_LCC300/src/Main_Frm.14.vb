@@ -46,6 +46,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path1)
@@ -53,6 +54,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
 
             End If
@@ -65,6 +67,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
 
             Else
@@ -73,6 +76,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
 
             End If
@@ -85,6 +89,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
 
             Else
@@ -93,6 +98,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
 
             End If
@@ -106,6 +112,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
 
             Else
@@ -114,6 +121,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
 
             End If
@@ -127,6 +135,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
 
             Else
@@ -135,6 +144,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
 
@@ -145,6 +155,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
 
             Else
@@ -153,6 +164,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
 
@@ -166,6 +178,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path7)
@@ -173,6 +186,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
 
@@ -185,6 +199,7 @@ Partial Public Class Main_Frm
                 If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                 Code(Val(sender.Tag) - 1000) = Res
             End If
+            Reg1.Dispose()
             Reg1 = Nothing
 
             RZ = RZ \ 2
@@ -198,6 +213,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path10)
@@ -205,6 +221,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
 
@@ -215,6 +232,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path12)
@@ -222,6 +240,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
             RZ = RZ \ 2
@@ -231,6 +250,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path14)
@@ -238,6 +258,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
             RZ = RZ \ 2
@@ -247,6 +268,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path8)
@@ -254,6 +276,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
             RZ = RZ \ 2
@@ -263,6 +286,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path13)
@@ -270,6 +294,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
             RZ = RZ \ 2
@@ -279,6 +304,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path11)
@@ -286,6 +312,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
             RZ = RZ \ 2
@@ -295,6 +322,7 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path9)
@@ -302,8 +330,10 @@ Partial Public Class Main_Frm
                     If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
                     Code(Val(sender.Tag) - 1000) = Res
                 End If
+                Reg.Dispose()
                 Reg = Nothing
             End If
+            DI.Dispose()
 
             ' The redraw comes once, after all fifteen tests, so several toggled bits appear
             ' together.
@@ -321,9 +351,8 @@ Partial Public Class Main_Frm
 
         Show_or_Not()
 
-        ' Only designations containing "AT" after their first character get hover borders. A
-        ' designation that starts with "AT" gives index 0 and does not match.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' Only designations containing "AT", such as ATE300, get hover borders.
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
 
             Dim DI As Graphics = sender.CreateGraphics()
             Dim STYLO As Pen
@@ -343,6 +372,8 @@ Partial Public Class Main_Frm
             ' control covers them until the mouse moves again. Where paths share an edge, the path
             ' drawn later wins.
             DI.DrawPath(STYLO, Path1)
+            STYLO.Dispose()
+            Rg.Dispose()
 
 
             Rg = New Region(Path3)
@@ -353,6 +384,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path3)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path5)
 
@@ -362,6 +395,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path5)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path6)
 
@@ -371,6 +406,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path6)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path4)
 
@@ -380,6 +417,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path4)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path2)
 
@@ -389,6 +428,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path2)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path7)
 
@@ -398,6 +439,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path7)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path15)
 
@@ -407,6 +450,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path15)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path10)
 
@@ -416,6 +461,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path10)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path12)
 
@@ -425,6 +472,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path12)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path14)
 
@@ -434,6 +483,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path14)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path8)
 
@@ -443,6 +494,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path8)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path13)
 
@@ -452,6 +505,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path13)
+            STYLO.Dispose()
+            Rg.Dispose()
 
             Rg = New Region(Path11)
 
@@ -461,6 +516,8 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path11)
+            STYLO.Dispose()
+            Rg.Dispose()
             Rg = New Region(Path9)
 
             If Rg.IsVisible(e.X, e.Y) Then
@@ -469,6 +526,9 @@ Partial Public Class Main_Frm
                 STYLO = New Pen(ColorBorderOff)
             End If
             DI.DrawPath(STYLO, Path9)
+            STYLO.Dispose()
+            Rg.Dispose()
+            DI.Dispose()
 
             ' These three displays are refreshed on every move over this display, whether or not a
             ' segment is hit.

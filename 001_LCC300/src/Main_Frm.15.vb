@@ -58,6 +58,7 @@ Partial Public Class Main_Frm
                     ' handler keeps the toggles already made.
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 ' Integer division keeps j a single power of two: 16384, 8192, ... , 1.
                 j = j \ 2
@@ -74,6 +75,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -89,6 +91,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -104,6 +107,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -119,6 +123,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -134,6 +139,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -149,6 +155,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 ' Path15 carries bit 7 (j = 128), the middle of the fifteen, which is why no
@@ -162,6 +169,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 'permuting
                 j = j \ 2
@@ -180,6 +188,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -195,6 +204,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -210,6 +220,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -225,6 +236,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -240,6 +252,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -255,6 +268,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
                 j = j \ 2
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -270,7 +284,9 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = Curseur
                 End If
+                MyRegion.Dispose()
                 MyRegion = Nothing
+                MyGraph.Dispose()
 
                 ' The picture is redrawn only after all fifteen tests, so every toggle from this
                 ' click shows at once.
@@ -293,10 +309,9 @@ Partial Public Class Main_Frm
         Dim MyRegion As Region
 
         Show_or_Not()
-        ' Outlines are drawn only when "AT" occurs after the first character of the designation. A
-        ' designation that starts with "AT" gives index 0 and draws nothing. This handler has no
-        ' Try, so any exception from NG or the drawing calls leaves it.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' Outlines are drawn only when the designation contains "AT", such as ATE300. This handler
+        ' has no Try, so any exception from NG or the drawing calls leaves it.
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
             MyGraph = sender.CreateGraphics
             ' A Region is built from the path so IsVisible can test the cursor point against the
             ' filled outline.
@@ -307,6 +322,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path1)                   'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path3)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -314,6 +331,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path3)                   'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path5)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -321,6 +340,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path5)                   'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path6)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -328,6 +349,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path6)                   'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path4)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -335,6 +358,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path4)                   'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path2)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -342,6 +367,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path2)                   'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path7)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -349,6 +376,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path7)                   'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path15)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -356,6 +385,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path15)                  'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path10)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -363,6 +394,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path10)                  'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path12)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -370,6 +403,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path12)                  'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path14)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -377,6 +412,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path14)                  'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path8)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -384,6 +421,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path8)
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path13)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -391,6 +430,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path13)                  'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path11)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -398,6 +439,8 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path11)                  'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path9)
             If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
                 Mypen = New Pen(ColorBorderOn)
@@ -405,6 +448,9 @@ Partial Public Class Main_Frm
                 Mypen = New Pen(ColorBorderOff)
             End If
             MyGraph.DrawPath(Mypen, Path9)                   'show the border of the ellipse
+            Mypen.Dispose()
+            MyRegion.Dispose()
+            MyGraph.Dispose()
             ' Hovering here also repaints the other three LCD pictures from their current codes.
             Rafraichit_LCD(PictureLCD5)
             Rafraichit_LCD(PictureLCD7)

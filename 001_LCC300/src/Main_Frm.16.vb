@@ -8,9 +8,9 @@ Partial Public Class Main_Frm
     Private Sub PictureLCD7_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD7.MouseMove
         Dim myPen As Pen
         Show_or_Not()
-        ' IndexOf returns 0 when the designation starts with "AT" and -1 when it is absent.
-        ' Outlines are therefore drawn only when "AT" occurs after the first character.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' IndexOf returns -1 when "AT" is absent, so outlines are drawn only for a designation
+        ' that contains it, such as ATE300.
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
             ' The control does not keep drawing done through CreateGraphics. The next repaint of
             ' the picture erases these outlines.
             Dim Graphic As Drawing.Graphics = sender.CreateGraphics
@@ -25,6 +25,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path1)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path3)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -32,6 +34,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path3)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path5)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -39,6 +43,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path5)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path6)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -46,6 +52,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path6)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path4)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -53,6 +61,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path4)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path2)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -60,6 +70,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path2)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path7)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -67,6 +79,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path7)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path15)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -74,6 +88,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path15)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path10)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -81,6 +97,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path10)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path12)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -88,6 +106,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path12)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path14)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -95,6 +115,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path14)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path8)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -102,6 +124,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path8)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path13)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -109,6 +133,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path13)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path11)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -116,6 +142,8 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path11)
+            myPen.Dispose()
+            MyRegion.Dispose()
             MyRegion = New Region(Path9)
             If MyRegion.IsVisible(e.X, e.Y) Then
                 myPen = New Pen(ColorBorderOn)
@@ -123,6 +151,9 @@ Partial Public Class Main_Frm
                 myPen = New Pen(ColorBorderOff)
             End If
             Graphic.DrawPath(myPen, Path9)
+            myPen.Dispose()
+            MyRegion.Dispose()
+            Graphic.Dispose()
             ' RE Traçage des segments
             Rafraichit_LCD(Me.PictureLCD5)
             Rafraichit_LCD(Me.PictureLCD6)
@@ -172,6 +203,7 @@ Partial Public Class Main_Frm
                 ' paths, both bits are toggled and both are stored.
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -187,6 +219,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -202,6 +235,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -217,6 +251,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -232,6 +267,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -247,6 +283,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -262,6 +299,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             ' Path15 gives bit &H80 in every range, so this test needs no range check.
@@ -274,6 +312,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -289,6 +328,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -304,6 +344,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -319,6 +360,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -334,6 +376,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -349,6 +392,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -364,6 +408,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
             Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
@@ -379,7 +424,9 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = TempCode
             End If
+            MyRegion.Dispose()
             MyRegion = Nothing
+            Graphic.Dispose()
             ' RE Traçage des segments
             Rafraichit_LCD(sender)
         Catch ex As Exception

@@ -62,6 +62,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '--------------------------------------------------------------
@@ -84,6 +85,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
 
@@ -102,6 +104,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '--------------------------------------------------------------
@@ -119,6 +122,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '--------------------------------------------------------------
@@ -136,6 +140,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '--------------------------------------------------------------
@@ -153,6 +158,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '--------------------------------------------------------------
@@ -170,6 +176,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
                 '--------------------------------------------------------------
                 Bitmask = Bitmask \ 2
@@ -183,6 +190,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
                 '-------------------------------------------------------------
                 Bitmask = Bitmask \ 2
@@ -199,6 +207,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '-------------------------------------------------------------
@@ -216,6 +225,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '-------------------------------------------------------------
@@ -233,6 +243,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '-------------------------------------------------------------
@@ -250,6 +261,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '-------------------------------------------------------------
@@ -267,6 +279,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '-------------------------------------------------------------
@@ -284,6 +297,7 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
 
                 '-------------------------------------------------------------
@@ -301,7 +315,9 @@ Partial Public Class Main_Frm
                     End If
                     Code(Val(sender.Tag) - 1000) = IndexLCD
                 End If
+                Zone.Dispose()
                 Zone = Nothing
+                objGraphics.Dispose()
                 ' The refresh runs once, after all fifteen tests, and only for the clicked box.
                 Rafraichit_LCD(sender)
             End If
@@ -317,9 +333,8 @@ Partial Public Class Main_Frm
     ''' </summary>
     Private Sub PictureLCD8_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD8.MouseMove
         Me.Show_or_Not()
-        ' IndexOf > 0 requires "AT" after the first character. A designation that has "AT" only at
-        ' its start draws nothing.
-        If ((NG.Designation.ToString.IndexOf("AT") > 0)) Then
+        ' A designation without "AT" draws nothing; ATE300 and ATT300 start with it.
+        If ((NG.Designation.ToString.IndexOf("AT") >= 0)) Then
 
             Dim objGraphics As Graphics
             ' Drawing goes straight to the control's surface, not through Paint, so the outlines
@@ -335,6 +350,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path1)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path3)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -343,6 +360,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path3)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path5)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -351,6 +370,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path5)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path6)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -359,6 +380,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path6)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path4)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -367,6 +390,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path4)
+            objpen.Dispose()
+            Zone.Dispose()
             '----------------------------------------------------------------------------------
             Zone = New Region(Path2)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -375,6 +400,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path2)
+            objpen.Dispose()
+            Zone.Dispose()
             '----------------------------------------------------------------------------------
             Zone = New Region(Path7)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -383,6 +410,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path7)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path15)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -391,6 +420,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path15)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path10)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -399,6 +430,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path10)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path12)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -407,6 +440,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path12)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path14)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -415,6 +450,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path14)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path8)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -423,6 +460,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path8)
+            objpen.Dispose()
+            Zone.Dispose()
             '----------------------------------------------------------------------------------
             Zone = New Region(Path13)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -431,6 +470,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path13)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path11)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -439,6 +480,8 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path11)
+            objpen.Dispose()
+            Zone.Dispose()
             '-----------------------------------------------------------------------------------
             Zone = New Region(Path9)
             If Zone.IsVisible(e.X, e.Y) Then
@@ -447,6 +490,9 @@ Partial Public Class Main_Frm
                 objpen = New Pen(ColorBorderOff)
             End If
             objGraphics.DrawPath(objpen, Path9)
+            objpen.Dispose()
+            Zone.Dispose()
+            objGraphics.Dispose()
             ' The three digit boxes are redrawn after the outlines on every move, even when the
             ' pointer has not crossed a zone edge.
             Rafraichit_LCD(PictureLCD5)

@@ -66,6 +66,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 ' Move to the next lower bit for the next outline.
@@ -89,6 +90,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -111,6 +113,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -133,6 +136,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -155,6 +159,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -177,6 +182,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -199,6 +205,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -219,6 +226,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -241,6 +249,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -263,6 +272,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -285,6 +295,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -307,6 +318,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -329,6 +341,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -351,6 +364,7 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
 
                 _Touch = _Touch \ 2
@@ -373,7 +387,9 @@ Partial Public Class Main_Frm
 
                 End If
 
+                _Quad.Dispose()
                 _Quad = Nothing
+                _PaintPicture.Dispose()
 
                 ' The digit is redrawn once, after all 15 tests, so it shows the final code rather
                 ' than an intermediate one.
@@ -399,10 +415,9 @@ Partial Public Class Main_Frm
 
         Show_or_Not()
 
-        ' IndexOf returns -1 when "AT" is absent and 0 when the designation starts with "AT". Both
-        ' cases are excluded, so hover drawing only happens when "AT" appears after the first
-        ' character.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' IndexOf returns -1 when "AT" is absent and 0 when the designation starts with "AT", as
+        ' ATE300 does, so hover drawing happens whenever the designation contains "AT".
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
 
             'Graphic
             _PaintPicture = sender.CreateGraphics
@@ -416,6 +431,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path1)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path3)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -424,6 +441,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path3)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path5)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -432,6 +451,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path5)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path6)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -440,6 +461,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path6)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path4)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -448,6 +471,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path4)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path2)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -456,6 +481,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path2)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path7)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -464,6 +491,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path7)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path15)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -472,6 +501,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path15)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path10)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -480,6 +511,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path10)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path12)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -488,6 +521,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path12)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path14)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -496,6 +531,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path14)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path8)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -504,6 +541,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path8)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path13)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -512,6 +551,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path13)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path11)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -520,6 +561,8 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path11)
+            _Pen.Dispose()
+            _Quad.Dispose()
 
             _Quad = New Region(Path9)
             If _Quad.IsVisible(e.X, e.Y) Then
@@ -528,6 +571,9 @@ Partial Public Class Main_Frm
                 _Pen = New Pen(ColorBorderOff)
             End If
             _PaintPicture.DrawPath(_Pen, Path9)
+            _Pen.Dispose()
+            _Quad.Dispose()
+            _PaintPicture.Dispose()
 
             ' After the borders are drawn, the neighbouring digits 10 to 12 are refreshed.
             ' PictureLCD9 itself is not passed here.

@@ -60,6 +60,7 @@ Partial Public Class Main_Frm
 					' leaves the earlier toggles stored.
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -76,6 +77,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -92,6 +94,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -108,6 +111,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -124,6 +128,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -140,6 +145,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -156,6 +162,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -170,6 +177,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -186,6 +194,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -202,6 +211,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -218,6 +228,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -234,6 +245,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -250,6 +262,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 				Puissance = Puissance \ 2
@@ -266,6 +279,7 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
 
 
@@ -283,7 +297,9 @@ Partial Public Class Main_Frm
 					End If
 					Code(Val(sender.Tag) - 1000) = I
 				End If
+				Region.Dispose()
 				Region = Nothing
+				G.Dispose()
 
 				' The digit is redrawn once, after all 15 bits have been checked.
 				Rafraichit_LCD(sender)
@@ -298,9 +314,9 @@ Partial Public Class Main_Frm
 		Dim MyPen As Pen
 
 		Show_or_Not()
-		' IndexOf must return more than 0, so a Designation that starts with "AT" gets no
-		' highlight. A null NG or Designation throws here, since this handler has no Try.
-		If (NG.Designation.ToString.IndexOf("AT") > 0) Then
+		' Only a Designation containing "AT", such as ATE300, gets the highlight. A null NG or
+		' Designation throws here, since this handler has no Try.
+		If (NG.Designation.ToString.IndexOf("AT") >= 0) Then
 
 			G = sender.CreateGraphics()
 
@@ -314,6 +330,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path1)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path3)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -322,6 +340,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path3)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path5)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -330,6 +350,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path5)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path6)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -338,6 +360,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path6)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path4)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -346,6 +370,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path4)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path2)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -354,6 +380,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path2)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path7)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -362,6 +390,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path7)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path15)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -370,6 +400,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path15)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path10)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -378,6 +410,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path10)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path12)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -386,6 +420,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path12)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path14)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -394,6 +430,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path14)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path8)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -402,6 +440,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path8)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path13)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -410,6 +450,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path13)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path11)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -418,6 +460,8 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path11)
+			MyPen.Dispose()
+			Region.Dispose()
 
 			Region = New Drawing.Region(Path9)
 			If Region.IsVisible(e.X, e.Y) Then
@@ -426,6 +470,9 @@ Partial Public Class Main_Frm
 				MyPen = New Pen(ColorBorderOff)
 			End If
 			G.DrawPath(MyPen, Path9)
+			MyPen.Dispose()
+			Region.Dispose()
+			G.Dispose()
 
 			' The three digit boxes are refreshed after the borders are drawn on PictureLCD10.
 			Rafraichit_LCD(PictureLCD9)

@@ -54,6 +54,7 @@ Partial Public Class Main_Frm
                 ' outlines therefore toggles all of their bits.
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             ' Integer halving, so cabrio goes 8192, 4096 and so on, down to 1 for bit 0.
@@ -67,6 +68,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -79,6 +81,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -91,6 +94,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -103,6 +107,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -115,6 +120,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -127,6 +133,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -140,6 +147,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -152,6 +160,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -164,6 +173,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -176,6 +186,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -188,6 +199,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -200,6 +212,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -212,6 +225,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
 
             cabrio = cabrio \ 2
@@ -224,7 +238,9 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = changement
             End If
+            Region1.Dispose()
             Region1 = Nothing
+            Graph.Dispose()
 
             ' Reached only when no exception occurred. Any failure above skips the redraw.
             Rafraichit_LCD(sender)
@@ -244,71 +260,101 @@ Partial Public Class Main_Frm
 
         Show_or_Not()
 
-        ' IndexOf must be greater than 0, so "AT" has to appear after the first character. A
-        ' designation that starts with "AT" or lacks it draws nothing.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' A designation that lacks "AT" draws nothing; ATE300 and ATT300 start with it.
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
             Graph = sender.CreateGraphics()
             ' Outlines follow the non-ATE300 bit order for every Gamme. Only the bit mapping in
             ' MouseDown is mirrored, not the shapes.
             Region1 = New System.Drawing.Region(Path1)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path1)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path3)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path3)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path5)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path5)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path6)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path6)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path4)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path4)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path2)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path2)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path7)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path7)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path15)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path15)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path10)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path10)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path12)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path12)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path14)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path14)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path8)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path8)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path13)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path13)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path11)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path11)
+            pinceau.Dispose()
+            Region1.Dispose()
 
             Region1 = New System.Drawing.Region(Path9)
             If Region1.IsVisible(e.X, e.Y) Then pinceau = New System.Drawing.Pen(ColorBorderOn) Else pinceau = New System.Drawing.Pen(ColorBorderOff)
             Graph.DrawPath(pinceau, Path9)
+            pinceau.Dispose()
+            Region1.Dispose()
+            Graph.Dispose()
 
             ' The three display pictures are redrawn after the outlines on every move.
             Rafraichit_LCD(PictureLCD9)

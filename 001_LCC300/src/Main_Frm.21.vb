@@ -54,6 +54,7 @@ Partial Public Class Main_Frm
                 ' therefore stay stored, even though the redraw is skipped.
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             ' Move to the next lower bit for the next segment. k goes 16384, 8192, 4096, and so on
             ' down to 1.
@@ -72,6 +73,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------------
@@ -88,6 +90,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------------
@@ -104,6 +107,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
 
@@ -121,6 +125,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------------
@@ -137,6 +142,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
@@ -153,6 +159,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
@@ -165,6 +172,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
@@ -181,6 +189,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
@@ -197,6 +206,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
@@ -213,6 +223,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
@@ -229,6 +240,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
@@ -245,6 +257,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             k = k \ 2
             '-----------------------------------------------
@@ -261,6 +274,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
             ' k is 1 here. This is the last of the 15 bits.
             k = k \ 2
@@ -278,7 +292,9 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = Valeur
             End If
+            R.Dispose()
             R = Nothing
+            clk.Dispose()
             ' The redraw happens once, after all 15 segments have been tested, so several toggled
             ' bits show together.
             Rafraichit_LCD(sender)
@@ -298,10 +314,9 @@ LabelFin:
     Private Sub PictureLCD12_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD12.MouseMove
         '**************************************************************************************
         Show_or_Not()
-        ' Applies only when "AT" occurs in the designation after its first character. IndexOf
-        ' returns -1 when the text is absent and 0 when the designation starts with "AT", and both
-        ' cases are excluded.
-        If NG.Designation.ToString.IndexOf("AT") > 0 Then
+        ' Applies only when "AT" occurs in the designation. IndexOf returns -1 when the text is
+        ' absent and 0 when the designation starts with "AT", as ATE300 does.
+        If NG.Designation.ToString.IndexOf("AT") >= 0 Then
             Dim clk As Graphics
             Dim R As Region
             Dim pen As Pen
@@ -318,6 +333,8 @@ LabelFin:
             ' The outline is drawn for every segment, whether the pointer is inside it or not, so
             ' that a segment left behind by the pointer loses its highlight.
             clk.DrawPath(pen, Path1)
+            pen.Dispose()
+            R.Dispose()
             '************************************************************************************** 
             R = New Region(Path3)
             If R.IsVisible(e.X, e.Y) Then
@@ -326,6 +343,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path3)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path5)
             If R.IsVisible(e.X, e.Y) Then
@@ -334,6 +353,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path5)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path6)
             If R.IsVisible(e.X, e.Y) Then
@@ -342,6 +363,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path6)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path4)
             If R.IsVisible(e.X, e.Y) Then
@@ -350,6 +373,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path4)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path2)
             If R.IsVisible(e.X, e.Y) Then
@@ -358,6 +383,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path2)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path7)
             If R.IsVisible(e.X, e.Y) Then
@@ -366,6 +393,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path7)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path15)
             If R.IsVisible(e.X, e.Y) Then
@@ -375,6 +404,8 @@ LabelFin:
             End If
             ' Path15 takes part in the hover the same way as the other segments.
             clk.DrawPath(pen, Path15)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path10)
             If R.IsVisible(e.X, e.Y) Then
@@ -383,6 +414,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path10)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path12)
             If R.IsVisible(e.X, e.Y) Then
@@ -391,6 +424,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path12)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path14)
             If R.IsVisible(e.X, e.Y) Then
@@ -399,6 +434,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path14)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path8)
             If R.IsVisible(e.X, e.Y) Then
@@ -407,6 +444,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path8)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path13)
             If R.IsVisible(e.X, e.Y) Then
@@ -415,6 +454,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path13)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path11)
             If R.IsVisible(e.X, e.Y) Then
@@ -423,6 +464,8 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path11)
+            pen.Dispose()
+            R.Dispose()
             '**************************************************************************************
             R = New Region(Path9)
             If R.IsVisible(e.X, e.Y) Then
@@ -431,6 +474,9 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             clk.DrawPath(pen, Path9)
+            pen.Dispose()
+            R.Dispose()
+            clk.Dispose()
             '**************************************************************************************
             Rafraichit_LCD(PictureLCD9)
             Rafraichit_LCD(PictureLCD10)

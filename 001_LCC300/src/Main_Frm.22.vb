@@ -50,6 +50,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -66,6 +67,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -82,6 +84,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -98,6 +101,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -114,6 +118,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -130,6 +135,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -146,6 +152,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -159,6 +166,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
 
@@ -176,6 +184,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -192,6 +201,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -208,6 +218,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -224,6 +235,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -240,6 +252,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -256,6 +269,7 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
 
             p = p \ 2
@@ -272,7 +286,9 @@ Partial Public Class Main_Frm
                 End If
                 Code(Val(sender.Tag) - 1000) = top
             End If
+            Region.Dispose()
             Region = Nothing
+            g.Dispose()
 
 
             ' Redrawing happens once, after all toggles, so a click that toggles several segments
@@ -434,7 +450,7 @@ Partial Public Class Main_Frm
             ' Creating the key first means OpenSubKey cannot return Nothing for a missing key.
             ' Writing under LocalMachine can fail without enough rights, and that case falls to
             ' the catch.
-            Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\KIMO\LCC300")
+            Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\KIMO\LCC300").Close()
             Key_ = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\KIMO\LCC300", True)
             ' A missing DataDir value is stored as an empty string, so later runs find it and fall
             ' back to the startup folder.

@@ -480,7 +480,7 @@ Chercher_Adresse:
 
         End Try
         MyForm.FormBorderStyle = FormBorderStyle.None
-        MyForm.Size = MyImage.Size
+        If MyImage IsNot Nothing Then MyForm.Size = MyImage.Size
         MyForm.BackgroundImage = MyImage
         MyForm.StartPosition = FormStartPosition.CenterScreen
         MyForm.TopMost = True
@@ -510,6 +510,7 @@ Chercher_Adresse:
         Else
             MyForm.Hide()
         End If
+        MyForm.Dispose()
 
         Beep()
         Me.Enabled = True

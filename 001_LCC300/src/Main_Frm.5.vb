@@ -305,13 +305,13 @@ Partial Public Class Main_Frm
         ' parent.
         NG.Capteur(c).combo.dock = DockStyle.Fill
         obj.Controls.Add(NG.Capteur(c).combo)
-        obj.Controls.Item(0) = NG.Capteur(c).combo
+        obj.Controls.SetChildIndex(NG.Capteur(c).combo, 0)
     End Sub
 
     Private Sub Make_Check(ByVal obj As Object, ByVal c As Integer)
         NG.Capteur(c).check.dock = DockStyle.Fill
         obj.Controls.Add(NG.Capteur(c).check)
-        obj.Controls.Item(0) = NG.Capteur(c).check
+        obj.Controls.SetChildIndex(NG.Capteur(c).check, 0)
     End Sub
 
 #End Region

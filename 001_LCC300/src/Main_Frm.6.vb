@@ -40,14 +40,14 @@ Partial Public Class Main_Frm
       NG.Capteur(c).labelplus.dock = DockStyle.Right
       obj.Controls.Add(NG.Capteur(c).numerik)
       obj.Controls.Add(NG.Capteur(c).labelplus)
-      obj.Controls.Item(0) = NG.Capteur(c).numerik
-      obj.Controls.Item(1) = NG.Capteur(c).labelplus
+      obj.Controls.SetChildIndex(NG.Capteur(c).numerik, 0)
+      obj.Controls.SetChildIndex(NG.Capteur(c).labelplus, 1)
 
     Else
 
       NG.Capteur(c).numerik.dock = DockStyle.Fill
       obj.Controls.Add(NG.Capteur(c).numerik)
-      obj.Controls.Item(0) = NG.Capteur(c).numerik
+      obj.Controls.SetChildIndex(NG.Capteur(c).numerik, 0)
 
     End If
     Exit Sub
@@ -56,6 +56,7 @@ ii_next:
     g = obj.CreateGraphics
     fh = g.MeasureString("AA", obj.font)
     t_h = fh.Height
+    g.Dispose()
     NG.Capteur(c).numerik.top = t_h
     ' Each field is a third of the width less one text height, and each unit label is half a
     ' field. Width 316 and t_h 16 give 8+100+50+100+50, leaving 8 on the right.
@@ -79,8 +80,8 @@ ii_next:
     obj.Controls.Add(NG.Capteur(c).numerik2)
     obj.Controls.Add(NG.Capteur(c).labelunite1)
     obj.Controls.Add(NG.Capteur(c).labelunite2)
-    obj.Controls.Item(0) = NG.Capteur(c).numerik
-    obj.Controls.Item(1) = NG.Capteur(c).numerik2
+    obj.Controls.SetChildIndex(NG.Capteur(c).numerik, 0)
+    obj.Controls.SetChildIndex(NG.Capteur(c).numerik2, 1)
   End Sub
 
   Private Sub Make_Label(ByVal obj As Object, ByVal c As Integer)

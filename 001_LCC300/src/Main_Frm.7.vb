@@ -28,8 +28,8 @@ Partial Public Class Main_Frm
         Obj.Controls.Item(0).Dock = DockStyle.Left
         Obj.Controls.Item(1).Dock = DockStyle.Right
 
-        Obj.Controls.Item(0) = NG.Capteur(c).Option_1
-        Obj.Controls.Item(1) = NG.Capteur(c).Option_2
+        Obj.Controls.SetChildIndex(NG.Capteur(c).Option_1, 0)
+        Obj.Controls.SetChildIndex(NG.Capteur(c).Option_2, 1)
 
     End Sub
 

@@ -94,6 +94,7 @@ Partial Public Class Main_Frm
             GB421.Tag = "417"
             GB500.Tag = "500" 'ETAT ALARME canal
             GB501.Tag = "501"
+            GB502.Tag = ""
             GB600.Tag = ""
             GB602.Tag = ""
             GB603.Tag = ""
@@ -104,6 +105,7 @@ Partial Public Class Main_Frm
             GB608.Tag = ""
             GB609.Tag = ""
             GB613.Tag = "" 'heure DO 
+            GB614.Tag = ""
             GB701.Tag = "1402"
 
         ElseIf InStr(NG.Designation, "AT", CompareMethod.Text) > 0 Then
@@ -173,6 +175,7 @@ Partial Public Class Main_Frm
             GB421.Tag = ""
             GB500.Tag = "" 'ETAT ALARME canal
             GB501.Tag = ""
+            GB502.Tag = ""
             GB600.Tag = ""
             GB602.Tag = "" 'heure DO 
             GB603.Tag = ""
@@ -182,6 +185,8 @@ Partial Public Class Main_Frm
             GB607.Tag = ""
             GB608.Tag = ""
             GB609.Tag = ""
+            GB613.Tag = ""
+            GB614.Tag = ""
             GB701.Tag = ""
         ElseIf InStr(NG.Designation, "HTP", CompareMethod.Text) > 0 Then
             PictureLCD1.Visible = False
@@ -390,6 +395,7 @@ Partial Public Class Main_Frm
             ' These defaults hold unless the domain checks below replace them.
             GB500.Tag = "500" 'ETAT ALARME canal
             GB501.Tag = "501"
+            GB502.Tag = ""
             If NG.Type_Domaine = typ_Domaine.Hygrometrie Then
                 ' This InStr has no CompareMethod, so case sensitivity follows the file's Option
                 ' Compare setting. Or on the two positions is nonzero when either text is found.

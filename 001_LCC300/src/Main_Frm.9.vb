@@ -610,9 +610,11 @@ Partial Public Class Main_Frm
                 g.DrawPolygon(aBorder, Segment14)
                 g.DrawPolygon(aBorder, Segment15)
                 g.Flush()
-                g.Dispose()
             End If
         Catch ex As Exception
+        Finally
+            ' Released also when drawing fails; none is made when the box is not drawn.
+            If aBrushOFF IsNot Nothing Then g.Dispose() : aBorder.Dispose() : aBrush.Dispose() : aBrushOFF.Dispose()
         End Try
 
     End Sub

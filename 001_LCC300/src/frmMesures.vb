@@ -140,8 +140,10 @@ Public Class FrmMesures
                 jetonLibre = True
             Catch ex As Exception
                 jetonLibre = True
-                ' Any failure stops polling for good, and the last values stay shown.
+                ' Any failure stops polling for good, and the last values stay shown. The device
+                ' leaves sensor mode.
                 Timer_Mesures.Enabled = False
+                lienNG.Com.Mode_Capteur(False)
             End Try
             Cursor = Windows.Forms.Cursors.Default
         End If

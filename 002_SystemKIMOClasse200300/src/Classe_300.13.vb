@@ -48,12 +48,13 @@ Partial Public Class Classe_300
     Private Function Combo_UniteHTP(ByRef Obj As Object, Optional ByVal Nbr As Integer = -1) As Object
         ' Obj is ByRef, so the caller's reference is replaced by the new ComboBox.
         Obj = New ComboBox
+        If Nbr >= 0 Then Obj_Items(Nbr, 0) = "Txt_DLL_Unite_Off"
         Obj.Items.Add(ReadResx("Txt_DLL_Unite_Off"))
         Obj.Items.Add("°C")
         Obj.Items.Add("°F")
         Obj.Items.Add("%HR")
-        ' The keys go into columns 4 to 9, matching the item indices: "Off" is 0, °C 1, °F 2, %HR
-        ' 3, and Info_1 to Info_4 are 4 to 9. With Nbr = -1 nothing is recorded.
+        ' The keys go into columns 0 and 4 to 9, matching the item indices: "Off" is 0, °C 1, °F 2,
+        ' %HR 3, and Info_1 to Info_4 are 4 to 9. With Nbr = -1 nothing is recorded.
         If Nbr >= 0 Then Obj_Items(Nbr, 4) = "Txt_DLL_Unite_Info_1"
         Obj.Items.Add(ReadResx("Txt_DLL_Unite_Info_1"))
         If Nbr >= 0 Then Obj_Items(Nbr, 5) = "Txt_DLL_Unite_Info_2"
@@ -140,6 +141,8 @@ Partial Public Class Classe_300
                             If p_Only220V Then p_Designation &= " H"
                             GoTo Fin
                         Else
+                            p_Designation = ""
+                            GoTo Fin
                         End If
                     Case typ_Domaine.Pression
                         If p_Gamme = Struct_Gamme.Classe_CPE300 Then
@@ -156,6 +159,8 @@ Partial Public Class Classe_300
                             p_Designation = "HTP300"
                             GoTo Fin
                         Else
+                            p_Designation = ""
+                            GoTo Fin
                         End If
                     Case typ_Domaine.Vitesse
                         If p_Gamme = Struct_Gamme.Classe_200 Then
@@ -167,12 +172,16 @@ Partial Public Class Classe_300
                             p_Designation = "CTV310"
                             GoTo Fin
                         Else
+                            p_Designation = ""
+                            GoTo Fin
                         End If
                     Case typ_Domaine.Temperature
                         If p_Gamme = Struct_Gamme.Classe_300 Then
                             p_Designation = "TT300"
                             GoTo Fin
                         Else
+                            p_Designation = ""
+                            GoTo Fin
                         End If
                     Case Else
                         p_Designation = ""
@@ -300,6 +309,8 @@ Fin:
                             If p_Only220V Then p_Designation &= " H"
                             GoTo Lecture_Soft
                         Else
+                            p_Designation = ""
+                            GoTo Lecture_Soft
                         End If
                     Case typ_Domaine.Pression
                         If p_Gamme = Struct_Gamme.Classe_CPE300 Then
@@ -316,6 +327,8 @@ Fin:
                             p_Designation = "HTP300"
                             GoTo Lecture_Soft
                         Else
+                            p_Designation = ""
+                            GoTo Lecture_Soft
                         End If
                     Case typ_Domaine.Vitesse
                         If p_Gamme = Struct_Gamme.Classe_200 Then
@@ -325,12 +338,16 @@ Fin:
                             p_Designation = "CTV310"
                             GoTo Lecture_Soft
                         Else
+                            p_Designation = ""
+                            GoTo Lecture_Soft
                         End If
                     Case typ_Domaine.Temperature
                         If p_Gamme = Struct_Gamme.Classe_300 Then
                             p_Designation = "TT300"
                             GoTo Lecture_Soft
                         Else
+                            p_Designation = ""
+                            GoTo Lecture_Soft
                         End If
                     Case Else
                         p_Designation = ""
@@ -379,14 +396,15 @@ Lecture_Soft:
         If p_Designation <> "" Then
             ' A TH model only counts as the same device when the stored and new soft versions are
             ' both above 15 or both 15 and below. For example, 14 against 16 gives False.
-            ' Convert.ToInt32 throws if either version string is not numeric.
+            ' Convert.ToInt32 throws if either version string is not numeric. The result falls
+            ' through to Suite, which leaves sensor mode.
             If InStr(p_Designation, "TH2") Or InStr(p_Designation, "TH3") Then                  'vérifier  les versions de soft pour les TH
                 If Convert.ToInt32(p_SoftVersion) > 15 And Convert.ToInt32(SoftVersion) > 15 Then
-                    Return True
+                    Presence_Same_Capteur = True
                 ElseIf Convert.ToInt32(p_SoftVersion) <= 15 And Convert.ToInt32(SoftVersion) <= 15 Then
-                    Return True
+                    Presence_Same_Capteur = True
                 Else
-                    Return False
+                    Presence_Same_Capteur = False
                 End If
             Else
                 Presence_Same_Capteur = True

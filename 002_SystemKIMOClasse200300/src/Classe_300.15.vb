@@ -155,7 +155,7 @@ Partial Public Class Classe_300
 
         Next i
         'write du soft vers
-        If IndexSoftVers > 0 Then
+        If IndexSoftVers >= 0 And SoftVersion IsNot Nothing Then
             Com.Write_Capteur(800, SoftVersion, False)
         End If
 ' This is reached after the loop or on the first write failure, so the read-back and closing

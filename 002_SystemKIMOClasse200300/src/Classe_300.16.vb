@@ -66,9 +66,9 @@ Partial Public Class Classe_300
             b = 0
         End If
 
-        ' If b = 0, the file is treated as empty: a fresh header is written and nothing from the
-        ' old file is kept.
-        If b > 0 Then         'le fichier existe et contient des donn餾s
+        ' An existing file keeps all its items, even when the free number b is 0. Only a new
+        ' file gets a fresh header.
+        If File.Exists(path) Then         'le fichier existe et contient des donn餾s
             ficheroO = New StreamReader(path)
             lecture = ficheroO.ReadToEnd()
             ficheroO.Close()

@@ -218,9 +218,9 @@ Partial Public Class Classe_300
             ' the error is ignored and the element stays.
             debut = debut - 1
             fin = InStr(debut + 10, tampon, "</" & "ITEM" & Format(Item, "0") & ">", CompareMethod.Text)
-            ' Moves fin to the end of the closing tag, so the removed span runs from "<ITEMn>"
-            ' through "</ITEMn>".
-            fin = fin + ("</" & "ITEM" & Format(Item, "0") & ">").Length
+            ' Moves fin (1-based) to the 0-based end of the closing tag, so the removed span runs
+            ' from "<ITEMn>" through "</ITEMn>".
+            fin = fin - 1 + ("</" & "ITEM" & Format(Item, "0") & ">").Length
             tampon = tampon.Remove(debut, fin - debut)
         Catch ex As Exception
         End Try

@@ -592,8 +592,8 @@ Partial Public Class Classe_300
         Obj.font = New Font("Arial", 10)
         Obj.maximum = 50
         Obj.minimum = -50
-        ' No Increment is set here, so the NumericUpDown default step of 1 applies even though
-        ' one decimal place is shown. The H2S entry above sets 0.1.
+        ' No Increment is set here: the °F companion below makes Struc_Fonction step both boxes
+        ' by 0.1, as the H2S entry above does.
         Obj.decimalplaces = 1
         Obj.tag = "1"
         a = New Windows.Forms.NumericUpDown

@@ -50,6 +50,8 @@ Partial Public Class Classe_300
                        ByVal res As System.Resources.ResourceManager, _
                        Optional ByVal Code As String = "")
 
+        ' The previous progress form is released; the bar moves to the new one.
+        If MyForm IsNot Nothing Then MyForm.Controls.Remove(PB) : MyForm.Dispose()
         MyForm = New System.Windows.Forms.Form
 
         MyResources = res
@@ -134,7 +136,8 @@ Partial Public Class Classe_300
         Application.DoEvents()
     End Sub
     Public Sub PB_Kill()
-        ' The form is only hidden, not disposed. A call made before PB_Make is ignored.
+        ' The form is only hidden; the next PB_Make disposes it. A call made before PB_Make is
+        ' ignored.
         Try : MyForm.Hide() : Catch ex As Exception : End Try
     End Sub
 

@@ -1136,10 +1136,11 @@ Public Class Struc_Fonction
                     While Me.Source.Capteur(i).adresse < Me.Adresse
                         i += 1
                     End While
-                    ' Both boxes are divided using the value of the entry at i + 1, and the
+                    ' Both thresholds (i + 2 and i + 3, after the mode combo at i + 1) take the
+                    ' format of the channel this selector names, as in Refresh_Unit, and the
                     ' label text of this entry is copied to the entry two places before it.
-                    Me.Source.Capteur(i + 1).Divise(Me.Source.Capteur(i + 1).p_value)
-                    Me.Source.Capteur(i + 2).Divise(Me.Source.Capteur(i + 1).p_value)
+                    Me.Source.Capteur(i + 2).Divise(Me.Source.Capteur(i).p_value)
+                    Me.Source.Capteur(i + 3).Divise(Me.Source.Capteur(i).p_value)
                     Me.Source.Capteur(i - 2).labelplus.text = Me.Source.Capteur(i).labelplus.text
                     Exit Sub
                 End If
@@ -1490,12 +1491,13 @@ Public Class Struc_Fonction
             Exit Sub
         End If
         Try
-            ' Rounds to 10^|DecimalPlaces - Tag| steps; for example, 12.3456 with a difference
-            ' of 2 becomes 1235 / 100 = 12.35. If the result falls outside the range, the
-            ' Catch clamps it to Maximum or Minimum.
-            Obj.Value = CDec(CDbl(Math.Round(CDbl(Obj.Value) * Diviseur(CInt(Tmp)))) / Diviseur(CInt(Tmp)))
+            ' Rounds to the box's decimal places, which ValueChanged has set from Tag, so the
+            ' nudges above go; for example, 12.3500001 with 2 decimals becomes 1235 / 100 =
+            ' 12.35. If the result falls outside the range, the Catch clamps it to Maximum or
+            ' Minimum.
+            Obj.Value = CDec(CDbl(Math.Round(CDbl(Obj.Value) * Diviseur(Obj.DecimalPlaces))) / Diviseur(Obj.DecimalPlaces))
         Catch exp As Exception
-            If CDbl(Math.Round(CDbl(Obj.Value) * Diviseur(CInt(Tmp))) / Diviseur(CInt(Tmp))) > CDbl(Obj.Maximum) Then
+            If CDbl(Math.Round(CDbl(Obj.Value) * Diviseur(Obj.DecimalPlaces)) / Diviseur(Obj.DecimalPlaces)) > CDbl(Obj.Maximum) Then
                 Obj.Value = Obj.Maximum
             Else
                 Obj.Value = Obj.Minimum
