@@ -35,7 +35,7 @@ Public Class FamilyTests
                 End Try
                 S.Window.Tab.SelectedTab = S.Window.TabReglages
                 Application.DoEvents()
-                Shown.Add(String.Join("|", S.Window.TabReglages.Controls.OfType(Of GroupBox)().Where(Function(B) B.Visible).Select(Function(B) B.Name)))
+                Shown.Add(String.Join("|", S.Window.TabReglages.Controls.OfType(Of GroupBox)().Where(Function(B) B.Visible).Select(Function(B) B.Name & " " & B.Text)))
             Next
             Assert.Equal(Shown(0), Shown(2))
         End Using
