@@ -11,15 +11,20 @@ Public Class DialogTests
                             End Sub
     End Sub
 
+    ''' <summary>Opens the adjustment window as MenuAjust_Click does, behind the licence check that the test starts past.</summary>
+    Private Shared Function OpenAdjustment(ByVal S As Session) As Ajust_Frm
+        Dim Ctrl As New Ajust_Frm(S.Window, S.Window.Resource)
+        Ctrl.Show()
+        Application.DoEvents()
+        Return Ctrl
+    End Function
+
     <Fact>
     Public Sub AdjustingTheVoltageOutputWritesItsTwoPointFit()
         Using S As New Session("200_300")
             S.Answers.Respond = Function(Text) "OK"
             Type(S, "0.7", "10.3")
-            ' As MenuAjust_Click does, behind the licence check that the test starts past.
-            Dim Ctrl As New Ajust_Frm(S.Window, S.Window.Resource)
-            Ctrl.Show()
-            Application.DoEvents()
+            Dim Ctrl = OpenAdjustment(S)
             Assert.Equal("CP303", Ctrl.Text)
             Assert.False(S.Window.Enabled)
             Ctrl.CheckOutput1V.Checked = True
@@ -40,9 +45,7 @@ Public Class DialogTests
             S.Device.Registers(8) = &H2 ' CTV200: speed, range class 200
             S.Answers.Respond = Function(Text) "OK"
             Type(S, {"fast"}.Concat(Enumerable.Repeat("1.5", 13)).ToArray())
-            Dim Ctrl As New Ajust_Frm(S.Window, S.Window.Resource)
-            Ctrl.Show()
-            Application.DoEvents()
+            Dim Ctrl = OpenAdjustment(S)
             Ctrl.CheckMesure1.Checked = True
             Ctrl.CheckMesure2.Checked = False
             Ctrl.ButtonStart.PerformClick()
@@ -56,9 +59,7 @@ Public Class DialogTests
     Public Sub StartingAnAdjustmentThatHasNoStepForTheModelLeavesAdjustmentMode()
         Using S As New Session("200_300")
             S.Device.Registers(8) = &H12 ' CTV310: speed, range class 300
-            Dim Ctrl As New Ajust_Frm(S.Window, S.Window.Resource)
-            Ctrl.Show()
-            Application.DoEvents()
+            Dim Ctrl = OpenAdjustment(S)
             Ctrl.CheckOutput1V.Checked = True
             Ctrl.ButtonStart.PerformClick()
             Assert.True(Ctrl.IsDisposed)
