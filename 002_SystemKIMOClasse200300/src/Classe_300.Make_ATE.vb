@@ -1,5 +1,3 @@
-Imports System.KIMO.Classe_100_200
-
 Partial Public Class Classe_300
 
 #Region "ADD STRUC FUNCTION A TOUS LES TYPES DE CONDITIONNEUR"
@@ -25,7 +23,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(0)
         ' In every entry here the second number is four times the function number, e.g. 3
         ' gives 12, 102 gives 408 and 302 gives 1208.
-        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_VersionSoft"), 3, 12, Classe_100_200.typ_Mode.Read, Obj, Me)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_VersionSoft"), 3, 12, typ_Mode.Read, Obj, Me)
         ' Capteur.Length - 1 is the slot just filled, so Pointeurs must be set before the next
         ' ReDim. Pointeurs and Traduc are indexed by function number, which reaches 705 in
         ' this routine, so both must be sized for that.
@@ -43,9 +41,9 @@ Partial Public Class Classe_300
         If Not Afficheur Then
             ' The channel count is editable only when Afficheur is true and is None otherwise.
             ' The serial number below is Read under the same flag.
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, Classe_100_200.typ_Mode.None, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.None, Obj, Me)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.Read_Write, Obj, Me)
         End If
         Pointeurs(100) = Capteur.Length - 1
         Traduc(100) = "Txt_Fct_100"
@@ -56,9 +54,9 @@ Partial Public Class Classe_300
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_105"), 101, 404, Classe_100_200.typ_Mode.Read, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_105"), 101, 404, typ_Mode.Read, Obj, Me)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_105"), 101, 404, Classe_100_200.typ_Mode.None, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_105"), 101, 404, typ_Mode.None, Obj, Me)
         End If
         Pointeurs(101) = Capteur.Length - 1
         Traduc(101) = "Txt_Fct_105"
@@ -80,9 +78,9 @@ Partial Public Class Classe_300
         ' The entry is Read_Write only when Afficheur and p_Modbus are both true. If either
         ' one is false, the entry is None.
         If (Afficheur And p_Modbus) Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_106"), 102, 408, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_106"), 102, 408, typ_Mode.Read_Write, Obj, Me)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_106"), 102, 408, Classe_100_200.typ_Mode.None, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_106"), 102, 408, typ_Mode.None, Obj, Me)
         End If
         Pointeurs(102) = Capteur.Length - 1
         Traduc(102) = "Txt_Fct_106"
@@ -100,9 +98,9 @@ Partial Public Class Classe_300
         ' Unlike the address, the baud rate and the mode entry below depend on p_Modbus alone,
         ' not on Afficheur.
         If p_Modbus Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_107"), 103, 412, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_107"), 103, 412, typ_Mode.Read_Write, Obj, Me)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_107"), 103, 412, Classe_100_200.typ_Mode.None, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_107"), 103, 412, typ_Mode.None, Obj, Me)
         End If
         Pointeurs(103) = Capteur.Length - 1
         Traduc(103) = "Txt_Fct_107"
@@ -127,9 +125,9 @@ Partial Public Class Classe_300
         RadioButton1.font = New System.Drawing.Font("Arial", 8) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         If p_Modbus Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104_ATT"), 104, 416, Classe_100_200.typ_Mode.Read_Write, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104_ATT"), 104, 416, typ_Mode.Read_Write, Obj, Me, RadioButton1)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104_ATT"), 104, 416, Classe_100_200.typ_Mode.None, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104_ATT"), 104, 416, typ_Mode.None, Obj, Me, RadioButton1)
         End If
         Pointeurs(104) = Capteur.Length - 1
         Traduc(104) = "Txt_Fct_104_ATT"
@@ -144,9 +142,9 @@ Partial Public Class Classe_300
             ' The trailing 800 equals this entry's second number. The channel 1 input limits
             ' below pass the same 800, channel 2 passes 804 and channel 3 passes 808, so each
             ' channel's range entries carry the same value as that channel's unit entry.
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite1"), 200, 800, Classe_100_200.typ_Mode.Read_Write, Obj, Me, Nothing, 800)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite1"), 200, 800, typ_Mode.Read_Write, Obj, Me, Nothing, 800)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite1"), 200, 800, Classe_100_200.typ_Mode.None, Obj, Me, Nothing, 800)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite1"), 200, 800, typ_Mode.None, Obj, Me, Nothing, 800)
         End If
         Pointeurs(200) = Capteur.Length - 1
         Traduc(200) = "Txt_DLL_Str_Unite1"
@@ -156,9 +154,9 @@ Partial Public Class Classe_300
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite2"), 201, 804, Classe_100_200.typ_Mode.Read_Write, Obj, Me, Nothing, 804)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite2"), 201, 804, typ_Mode.Read_Write, Obj, Me, Nothing, 804)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite2"), 201, 804, Classe_100_200.typ_Mode.None, Obj, Me, Nothing, 804)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite2"), 201, 804, typ_Mode.None, Obj, Me, Nothing, 804)
         End If
         Pointeurs(201) = Capteur.Length - 1
         Traduc(201) = "Txt_DLL_Str_Unite2"
@@ -168,9 +166,9 @@ Partial Public Class Classe_300
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite3"), 202, 808, Classe_100_200.typ_Mode.Read_Write, Obj, Me, Nothing, 808)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite3"), 202, 808, typ_Mode.Read_Write, Obj, Me, Nothing, 808)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite3"), 202, 808, Classe_100_200.typ_Mode.None, Obj, Me, Nothing, 808)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Str_Unite3"), 202, 808, typ_Mode.None, Obj, Me, Nothing, 808)
         End If
         Pointeurs(202) = Capteur.Length - 1
         Traduc(202) = "Txt_DLL_Str_Unite3"
@@ -187,9 +185,9 @@ Partial Public Class Classe_300
         ' Switching a channel on or off, its decimal places and its input limits are all
         ' editable only when Afficheur is true. Otherwise they are None.
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel1"), 300, 1200, Classe_100_200.typ_Mode.Read_Write, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel1"), 300, 1200, typ_Mode.Read_Write, Obj, Me, RadioButton1)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel1"), 300, 1200, Classe_100_200.typ_Mode.None, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel1"), 300, 1200, typ_Mode.None, Obj, Me, RadioButton1)
         End If
         Pointeurs(300) = Capteur.Length - 1
         Traduc(300) = "Txt_DLL_Select_Channel1"
@@ -208,9 +206,9 @@ Partial Public Class Classe_300
         Obj.font = New System.Drawing.Font("Arial", 10)
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 301, 1204, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 301, 1204, typ_Mode.Read_Write, Obj, Me)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 301, 1204, Classe_100_200.typ_Mode.None, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 301, 1204, typ_Mode.None, Obj, Me)
         End If
         Pointeurs(301) = Capteur.Length - 1
         Traduc(301) = "Txt_DLL_Virgule_Position"
@@ -226,9 +224,9 @@ Partial Public Class Classe_300
         Obj.tag = "1"
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini1"), 302, 1208, Classe_100_200.typ_Mode.Read_Write, Obj, Me, Nothing, 800)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini1"), 302, 1208, typ_Mode.Read_Write, Obj, Me, Nothing, 800)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini1"), 302, 1208, Classe_100_200.typ_Mode.None, Obj, Me, Nothing, 800)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini1"), 302, 1208, typ_Mode.None, Obj, Me, Nothing, 800)
         End If
         Pointeurs(302) = Capteur.Length - 1
         Traduc(302) = "Txt_DLL_Input_Mini1"
@@ -242,9 +240,9 @@ Partial Public Class Classe_300
         Obj.tag = "1"
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi1"), 303, 1212, Classe_100_200.typ_Mode.Read_Write, Obj, Me, Nothing, 800)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi1"), 303, 1212, typ_Mode.Read_Write, Obj, Me, Nothing, 800)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi1"), 303, 1212, Classe_100_200.typ_Mode.None, Obj, Me, Nothing, 800)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi1"), 303, 1212, typ_Mode.None, Obj, Me, Nothing, 800)
         End If
         Pointeurs(303) = Capteur.Length - 1
         Traduc(303) = "Txt_DLL_Input_Maxi1"
@@ -258,9 +256,9 @@ Partial Public Class Classe_300
         RadioButton1.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel2"), 304, 1216, Classe_100_200.typ_Mode.Read_Write, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel2"), 304, 1216, typ_Mode.Read_Write, Obj, Me, RadioButton1)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel2"), 304, 1216, Classe_100_200.typ_Mode.None, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel2"), 304, 1216, typ_Mode.None, Obj, Me, RadioButton1)
         End If
         Pointeurs(304) = Capteur.Length - 1
         Traduc(304) = "Txt_DLL_Select_Channel2"
@@ -275,9 +273,9 @@ Partial Public Class Classe_300
         Obj.font = New System.Drawing.Font("Arial", 10)
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 305, 1220, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 305, 1220, typ_Mode.Read_Write, Obj, Me)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 305, 1220, Classe_100_200.typ_Mode.None, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 305, 1220, typ_Mode.None, Obj, Me)
         End If
         Pointeurs(305) = Capteur.Length - 1
         Traduc(305) = "Txt_DLL_Virgule_Position"
@@ -291,9 +289,9 @@ Partial Public Class Classe_300
         Obj.tag = "1"
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini2"), 306, 1224, Classe_100_200.typ_Mode.Read_Write, Obj, Me, Nothing, 804)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini2"), 306, 1224, typ_Mode.Read_Write, Obj, Me, Nothing, 804)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini2"), 306, 1224, Classe_100_200.typ_Mode.None, Obj, Me, Nothing, 804)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini2"), 306, 1224, typ_Mode.None, Obj, Me, Nothing, 804)
         End If
         Pointeurs(306) = Capteur.Length - 1
         Traduc(306) = "Txt_DLL_Input_Mini2"
@@ -307,9 +305,9 @@ Partial Public Class Classe_300
         Obj.tag = "1"
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi2"), 307, 1228, Classe_100_200.typ_Mode.Read_Write, Obj, Me, Nothing, 804)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi2"), 307, 1228, typ_Mode.Read_Write, Obj, Me, Nothing, 804)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi2"), 307, 1228, Classe_100_200.typ_Mode.None, Obj, Me, Nothing, 804)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi2"), 307, 1228, typ_Mode.None, Obj, Me, Nothing, 804)
         End If
         Pointeurs(307) = Capteur.Length - 1
         Traduc(307) = "Txt_DLL_Input_Maxi2"
@@ -323,9 +321,9 @@ Partial Public Class Classe_300
         RadioButton1.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel3"), 308, 1232, Classe_100_200.typ_Mode.Read_Write, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel3"), 308, 1232, typ_Mode.Read_Write, Obj, Me, RadioButton1)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel3"), 308, 1232, Classe_100_200.typ_Mode.None, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel3"), 308, 1232, typ_Mode.None, Obj, Me, RadioButton1)
         End If
         Pointeurs(308) = Capteur.Length - 1
         Traduc(308) = "Txt_DLL_Select_Channel3"
@@ -340,9 +338,9 @@ Partial Public Class Classe_300
         Obj.font = New System.Drawing.Font("Arial", 10)
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 309, 1236, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 309, 1236, typ_Mode.Read_Write, Obj, Me)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 309, 1236, Classe_100_200.typ_Mode.None, Obj, Me)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Virgule_Position"), 309, 1236, typ_Mode.None, Obj, Me)
         End If
         Pointeurs(309) = Capteur.Length - 1
         Traduc(309) = "Txt_DLL_Virgule_Position"
@@ -356,9 +354,9 @@ Partial Public Class Classe_300
         Obj.tag = "1"
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini3"), 310, 1240, Classe_100_200.typ_Mode.Read_Write, Obj, Me, Nothing, 808)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini3"), 310, 1240, typ_Mode.Read_Write, Obj, Me, Nothing, 808)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini3"), 310, 1240, Classe_100_200.typ_Mode.None, Obj, Me, Nothing, 808)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Mini3"), 310, 1240, typ_Mode.None, Obj, Me, Nothing, 808)
         End If
         Pointeurs(310) = Capteur.Length - 1
         Traduc(310) = "Txt_DLL_Input_Mini3"
@@ -372,9 +370,9 @@ Partial Public Class Classe_300
         Obj.tag = "1"
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi3"), 311, 1244, Classe_100_200.typ_Mode.Read_Write, Obj, Me, Nothing, 808)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi3"), 311, 1244, typ_Mode.Read_Write, Obj, Me, Nothing, 808)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi3"), 311, 1244, Classe_100_200.typ_Mode.None, Obj, Me, Nothing, 808)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Input_Maxi3"), 311, 1244, typ_Mode.None, Obj, Me, Nothing, 808)
         End If
         Pointeurs(311) = Capteur.Length - 1
         Traduc(311) = "Txt_DLL_Input_Maxi3"
@@ -386,7 +384,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(Capteur.Length)
         ' "aaa" is a literal caption, not a resource key, so no Traduc entry is made for 700
         ' to 705. These labels are Read_Write whatever the values of Afficheur and p_Modbus.
-        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 700, 2800, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 700, 2800, typ_Mode.Read_Write, Obj, Me)
         Pointeurs(700) = Capteur.Length - 1
 
         'Label
@@ -394,7 +392,7 @@ Partial Public Class Classe_300
         Obj.tag = "0" ' VB6 TO VB NET
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 701, 2804, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 701, 2804, typ_Mode.Read_Write, Obj, Me)
         Pointeurs(701) = Capteur.Length - 1
 
         'Label
@@ -402,7 +400,7 @@ Partial Public Class Classe_300
         Obj.tag = "0" ' VB6 TO VB NET
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 702, 2808, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 702, 2808, typ_Mode.Read_Write, Obj, Me)
         Pointeurs(702) = Capteur.Length - 1
 
         'Label
@@ -410,7 +408,7 @@ Partial Public Class Classe_300
         Obj.tag = "0" ' VB6 TO VB NET
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 703, 2812, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 703, 2812, typ_Mode.Read_Write, Obj, Me)
         Pointeurs(703) = Capteur.Length - 1
 
         'Label
@@ -418,7 +416,7 @@ Partial Public Class Classe_300
         Obj.tag = "0" ' VB6 TO VB NET
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 704, 2816, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 704, 2816, typ_Mode.Read_Write, Obj, Me)
         Pointeurs(704) = Capteur.Length - 1
 
         'Label
@@ -426,7 +424,7 @@ Partial Public Class Classe_300
         Obj.tag = "0" ' VB6 TO VB NET
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 705, 2820, Classe_100_200.typ_Mode.Read_Write, Obj, Me)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction("aaa", 705, 2820, typ_Mode.Read_Write, Obj, Me)
         Pointeurs(705) = Capteur.Length - 1
 
     End Sub

@@ -1,10 +1,3 @@
-Imports System.KIMO.Usb
-Imports System.KIMO.Bluetooth
-Imports System.KIMO.Bluetooth.HID
-Imports System.KIMO.Config
-Imports System.KIMO.Flash
-
-
 Partial Public Class Classe_300
 
 #Region "Configuration"

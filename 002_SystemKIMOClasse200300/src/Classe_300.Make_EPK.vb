@@ -4,9 +4,6 @@ Imports System.IO.Ports
 Imports System.Math
 Imports System.Windows.Forms
 Imports System.Drawing
-Imports System.KIMO.Functions_V18
-Imports Ports_RS232.KIMO_RS232
-Imports System.KIMO.Language
 
 Partial Public Class Classe_300
 
@@ -47,7 +44,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         ' Code 100 is writable only when a display is fitted and Gamme is not 0. Otherwise the
         ' entry is still created with mode None, so Pointeurs(100) is filled in every case.
-        If Gamme = 0 Or Not Afficheur Then
+        If Gamme = Struct_Gamme.Classe_200 Or Not Afficheur Then
             Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.None, Obj, Me, Nothing)
         Else
             Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.Read_Write, Obj, Me, Nothing)
@@ -96,7 +93,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         ' Both branches create a writable entry. Gamme only chooses which pair of labels is shown,
         ' along with the matching keys in Obj_Items.
-        If Gamme = 0 Then
+        If Gamme = Struct_Gamme.Classe_200 Then
             Obj.text = ReadResx("Txt_DLL_RS232_1")
             Obj0.text = ReadResx("Txt_DLL_RS232_2")
             Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 103, 412, typ_Mode.Read_Write, Obj, Me, Obj0)
@@ -606,7 +603,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         ' The autozero delay is writable only when Gamme is 1. Code 100, by contrast, accepts any
         ' nonzero Gamme.
-        If Gamme = 1 Then
+        If Gamme = Struct_Gamme.Classe_300 Then
             Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_TempoAutozero"), 501, 2004, typ_Mode.Read_Write, Obj, Me, Nothing)
         Else
             Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_TempoAutozero"), 501, 2004, typ_Mode.None, Obj, Me, Nothing)
