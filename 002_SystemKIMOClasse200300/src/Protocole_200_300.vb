@@ -48,27 +48,21 @@ Public Class Protocole_200_300
   End Function
 
   Private Function Read(ByRef str As String) As Boolean
-    Dim Dummy As Integer = 0
-    Dim Ok As Boolean = False
-    Dim Dummy_Bool As Boolean = False
-    Dim Done As Boolean
+    Dim Essais As Integer = 0
     Dim I As Integer
     Dim Temp_Byte(MSC.BufferSize) As Byte
-    Dim Uknown As Integer = 0
-    Dim Finished As Boolean = False
-    Dim Dummy_byte(MSC.BufferSize) As Byte
+    Dim Nb_Recus As Integer = 0
+    Dim Recus(MSC.BufferSize) As Byte
     Dim Temp_String As String
     Dim Temp_UTF8 As New System.Text.UTF8Encoding
-    Dim Temp_ASCII As New System.Text.ASCIIEncoding
     Dim Trouve As Boolean = MSC.IsOpen
-    Dim TU As Integer
     Dim J As Integer
 
     Temp_String = ""
     If MSC.IsOpen Then
       Do
         Try
-          MSC._R()
+          MSC.Read(MSC.BufferSize)
         Catch exc As Exception
         End Try
 
@@ -79,14 +73,14 @@ Public Class Protocole_200_300
 
         For I = 0 To Temp_Byte.Length - 1
           If Temp_Byte(I) > 32 Then
-            Dummy_byte(Uknown) = Temp_Byte(I)
-            Uknown += 1
+            Recus(Nb_Recus) = Temp_Byte(I)
+            Nb_Recus += 1
           End If
         Next
-        Temp_String = Temp_UTF8.GetString(Dummy_byte)
-        Dummy += 1
-        If Temp_String.IndexOf("E") >= 0 Then Dummy += 10
-        If Dummy >= 10 Then Exit Do
+        Temp_String = Temp_UTF8.GetString(Recus)
+        Essais += 1
+        If Temp_String.IndexOf("E") >= 0 Then Essais += 10
+        If Essais >= 10 Then Exit Do
         If Val(Temp_String) = 0 And Temp_String.IndexOf("0") < 0 Then
         Else
           Exit Do
@@ -96,7 +90,7 @@ Public Class Protocole_200_300
       If Temp_String.IndexOf(">") > 0 Then
         Temp_String = Temp_String.Remove(Temp_String.IndexOf(">"), Temp_String.Length - Temp_String.IndexOf(">"))
       End If
-      If Dummy > 10 Then Dummy = Dummy - 10
+      If Essais > 10 Then Essais = Essais - 10
       Try
         If Temp_String.IndexOf("?") >= 0 Then Temp_String = Temp_String.Replace("?", "")
       Catch exc As Exception
@@ -124,7 +118,6 @@ Public Class Protocole_200_300
 
   Public Function Send_Capteur(ByVal Chaine As String, ByRef Data As Integer, Optional ByVal Control As Boolean = True, Optional ByVal Time_out As Integer = 1000) As Boolean
 
-    Dim Resultat As Boolean
     Dim Temp_String As String
 
     Send_Capteur = True
@@ -161,8 +154,6 @@ Public Class Protocole_200_300
   End Function
 
   Public Function Read_Capteur(ByVal Adresse As Integer, ByRef Data As Integer) As Boolean
-    Dim Old_Timeout As Long
-    Dim Resultat As Boolean
     Dim Temp_String As String
 
     Read_Capteur = True
@@ -186,8 +177,6 @@ Public Class Protocole_200_300
   End Function
 
   Public Function Write_Capteur(ByVal Adresse As Integer, ByRef Data As Integer, ByVal Quick As Boolean) As Boolean
-    Dim Resultat As Boolean
-    Dim b As Boolean = True
     Dim Temp_String As String
 
     Write_Capteur = True
@@ -212,7 +201,6 @@ suite:
 
   Public Function Read_SPI(ByVal Adresse As Long, ByRef Data As Long) As Boolean
     Dim Compteur As Byte
-    Dim Resultat As Boolean
     Dim Temp_String As String = ""
     Read_SPI = True
 
@@ -240,17 +228,14 @@ again:
 
   Public Function Write_SPI(ByVal Adresse As Long, ByRef Data As Long) As Boolean
     Dim Compteur As Byte
-    Dim Resultat As Boolean
     Dim Temp_String As String
-    Dim Dummy As Long
     Write_SPI = True
     Compteur = 25
-    Dummy = Data
     Open()
     MSC.Timeout = TimeOut_SPI
     MSC.Reset()
     Try
-      MSC.Write("WS(" + Adresse.ToString + "," + Dummy.ToString + ")")
+      MSC.Write("WS(" + Adresse.ToString + "," + Data.ToString + ")")
     Catch ex As Exception
     End Try
     Do While Compteur > 0
@@ -260,7 +245,7 @@ again:
       If Write_SPI = True Then Compteur = 0
 
     Loop
-    If Math.Abs(Val(Temp_String)) <> Math.Abs(Dummy) Then Write_SPI = False
+    If Math.Abs(Val(Temp_String)) <> Math.Abs(Data) Then Write_SPI = False
     Close()
     Exit Function
 
@@ -268,7 +253,6 @@ again:
 
   Public Function Read_KiClip(ByVal Adresse As Long, ByRef Data As Long) As Boolean
     Dim Compteur As Byte
-    Dim Resultat As Boolean
     Dim Temp_String As String = ""
     Read_KiClip = True
 
@@ -296,7 +280,6 @@ sortie:
 
   Public Function Write_KiClip(ByVal Adresse As Long, ByRef Data As Long) As Boolean
     Dim Compteur As Byte
-    Dim Resultat As Boolean
     Dim Temp_String As String = ""
     Write_KiClip = True
     Open()

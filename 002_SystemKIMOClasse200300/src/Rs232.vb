@@ -139,10 +139,6 @@ Public Class Rs232
         Return Count
     End Function
 
-    Public Function _R() As Int32
-        Return Read(m_BufferSize)
-    End Function
-
     Public Overloads Sub Write(ByVal Buffer As Byte()) Implements I_RS232.Write
         If Not IsOpen Then Throw New IO.IOException("COM" & Port & " closed")
         c_write(Fd, Buffer, New IntPtr(Buffer.Length))
