@@ -47,7 +47,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(Capteur.Length ) ' Offset
         ' Calibration is editable only when Gamme is non-zero and a display is fitted; Or
         ' evaluates both sides.
-        If Gamme = 0 Or Not Afficheur Then
+        If Gamme = Struct_Gamme.Classe_200 Or Not Afficheur Then
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, &H190, typ_Mode.None, Obj, Me)
         Else
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, &H190, typ_Mode.Read_Write, Obj, Me)
@@ -103,7 +103,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(Capteur.Length) ' Type RS232
         ' Type RS232 is always Read_Write; only its labels depend on Gamme = 0, and Obj_Items(103,
         ' …) must take the same branch as the texts.
-        If Gamme = 0 Then
+        If Gamme = Struct_Gamme.Classe_200 Then
             Obj.text = ReadResx("Txt_DLL_RS232_1")
             Obj2.text = ReadResx("Txt_DLL_RS232_2")
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 103, &H19C, typ_Mode.Read_Write, Obj, Me, Obj2)
@@ -703,7 +703,7 @@ Partial Public Class Classe_300
             ReDim Preserve Capteur(Capteur.Length)
             ' The autozero delay is editable only when Gamme = 1; the integration entry above is
             ' always editable for pressure.
-            If Gamme = 1 Then
+            If Gamme = Struct_Gamme.Classe_300 Then
                 Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_TempoAutozero"), 501, &H7D4, typ_Mode.Read_Write, Obj, Me)
             Else
                 Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_TempoAutozero"), 501, &H7D4, typ_Mode.None, Obj, Me)

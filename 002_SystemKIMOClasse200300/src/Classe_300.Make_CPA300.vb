@@ -53,7 +53,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(Capteur.Length)
         ' The entry is always added so the table layout does not change. It is left in
         ' typ_Mode.None when Gamme is 0 or there is no Afficheur.
-        If Gamme = 0 Or Not Afficheur Then
+        If Gamme = Struct_Gamme.Classe_200 Or Not Afficheur Then
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.None, Obj, Me)
         Else
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.Read_Write, Obj, Me)
@@ -81,7 +81,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(Capteur.Length)
         ' Both branches build the same entry at 404. Only the texts of the two radio buttons and
         ' their Obj_Items keys depend on Gamme = 0.
-        If Gamme = 0 Then
+        If Gamme = Struct_Gamme.Classe_200 Then
             Obj.text = ReadResx("Txt_DLL_RS232_1")
             ObjA.text = ReadResx("Txt_DLL_RS232_2")
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, ObjA)
@@ -717,7 +717,7 @@ Partial Public Class Classe_300
         ReDim Preserve Capteur(Capteur.Length)
         ' Autozero delay is Read_Write only for Gamme 1 or 9; in every other case the entry stays
         ' None.
-        If Gamme = 1 Or Gamme = 9 Then
+        If Gamme = Struct_Gamme.Classe_300 Or Gamme = Struct_Gamme.Classe_CPA_THA Then
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_TempoAutozero"), 501, 2004, typ_Mode.Read_Write, Obj, Me)
         Else
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_TempoAutozero"), 501, 2004, typ_Mode.None, Obj, Me)

@@ -43,7 +43,7 @@ Partial Public Class Classe_300
         ' When the condition fails, the entry is still added, with mode None. This keeps positions
         ' in Capteur and Pointeurs the same for every configuration. Here read/write needs both a
         ' nonzero Gamme and Afficheur.
-        If (Gamme = 0) Or Not (Afficheur) Then
+        If (Gamme = Struct_Gamme.Classe_200) Or Not (Afficheur) Then
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.None, Obj, Me)
         Else
             Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.Read_Write, Obj, Me)

@@ -46,7 +46,7 @@ Partial Public Class Classe_300
         ' Function 100 is editable only when Gamme is nonzero and a display is present.
         ' Otherwise the entry is still added with typ_Mode.None, so the indices of the entries
         ' after it do not shift.
-        If (Gamme = 0) Or (Not Afficheur) Then
+        If (Gamme = Struct_Gamme.Classe_200) Or (Not Afficheur) Then
             Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.None, Obj, Me)
         Else
             Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_100"), 100, 400, typ_Mode.Read_Write, Obj, Me)
@@ -60,7 +60,7 @@ Partial Public Class Classe_300
         Obj.font = New Font("Arial", 8)
         a.font = New Font("Arial", 8)
         ReDim Preserve Capteur(UBound(Capteur) + 1)
-        If Gamme = 0 Then
+        If Gamme = Struct_Gamme.Classe_200 Then
             Obj.text = ReadResx("Txt_DLL_RS232_1")
             a.text = ReadResx("Txt_DLL_RS232_2")
             Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, a)

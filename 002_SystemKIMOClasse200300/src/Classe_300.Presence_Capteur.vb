@@ -424,7 +424,7 @@ Suite:
         If Presence_Capteur(ComPort) = True Then
             Select Case p_Gamme
                 ' Class values up to 1 share Make_200_300.
-                Case Is <= 1
+                Case Is <= Struct_Gamme.Classe_300
                     Call Make_200_300(Capteur)
                 Case Struct_Gamme.Classe_CPE300
                     Call Make_CPE(Capteur)
