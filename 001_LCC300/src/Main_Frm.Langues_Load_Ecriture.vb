@@ -199,7 +199,7 @@ N_i_suis_pas_ici:
         ' second time.
         LabelOptions.Text = ""
         ' Option1 is listed only for ranges 0, 1 and 15, and only when NG.Afficheur is set.
-        If NG.Gamme = 0 Or NG.Gamme = 1 Or NG.Gamme = 15 Then
+        If NG.Gamme = Struct_Gamme.Classe_200 Or NG.Gamme = Struct_Gamme.Classe_300 Or NG.Gamme = Struct_Gamme.Classe_Etalon Then
             If NG.Afficheur Then
                 With LabelOptions
                     .Text &= Resource.GetObject("Txt_Frm_Option1") & vbCrLf
@@ -607,7 +607,7 @@ Chercher_Adresse:
                 ' reply means no sensor.
                 MsgBox(Resource.GetObject("Txt_Frm_IncompatibiliteProfil"))
             Else
-                MsgBox(Resource.GetObject("Txt_Frm_NoCapteur"), CType(Classe_300.EnumBoutonsMsgBox.OKOnly + Classe_300.EnumIconMsgBox.Exclamation, MsgBoxStyle))
+                MsgBox(Resource.GetObject("Txt_Frm_NoCapteur"), MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
             End If
         End If
         Timer1.Enabled = True

@@ -38,14 +38,6 @@ Partial Public Class Classe_300
 	Public Const CAL5 As Integer = 5
 	Public Const CAL6 As Integer = 6
 
-	Public Enum EnumBoutonsMsgBox
-		OKOnly = 0
-	End Enum
-
-	Public Enum EnumIconMsgBox
-		Exclamation = 48
-	End Enum
-
 #Region "Sub completes pour les Sauvegardes et Rappels sonde"
 
     ''' <summary>
@@ -234,15 +226,15 @@ Partial Public Class Classe_300
                 If InStr(tampon, "ITEM" & Format(Item, "0") & ">", CompareMethod.Text) > 0 Then _
                 tampon = tampon.Replace("ITEM" & Format(Item, "0") & ">", "ITEM" & Format(Item - 1, "0") & ">")
             Else
-                '- Không còn nữa
+                '- il n'y en a plus
                 Exit Do
             End If
         Loop
-        Dim test1 As New System.IO.StreamWriter(Path)
-        test1.Write(tampon)
-        test1.Close()
+        Dim Fichier As New System.IO.StreamWriter(Path)
+        Fichier.Write(tampon)
+        Fichier.Close()
         test = Nothing
-        test1 = Nothing
+        Fichier = Nothing
         '-----------------------------------------------------------------
         Application.DoEvents()
         System.Threading.Thread.Sleep(200)
