@@ -15,7 +15,7 @@ Partial Public Class Classe_300
         Dim i, nb_profil As Integer
         Dim MyInpubox As MSG
         Dim value As Double
-        Dim ficheroO As StreamReader
+        Dim Lecteur As StreamReader
         Dim stx As Integer
         Dim doc As XmlDataDocument
 
@@ -68,22 +68,22 @@ Partial Public Class Classe_300
 
         ' An existing file keeps all its items, even when the free number b is 0. Only a new
         ' file gets a fresh header.
-        If File.Exists(path) Then         'le fichier existe et contient des donn餾s
-            ficheroO = New StreamReader(path)
-            lecture = ficheroO.ReadToEnd()
-            ficheroO.Close()
+        If File.Exists(path) Then         'le fichier existe et contient des données
+            Lecteur = New StreamReader(path)
+            lecture = Lecteur.ReadToEnd()
+            Lecteur.Close()
             ' InStr is 1-based, so Left(lecture, stx - 1) keeps everything before the closing tag.
             ' The new item and a new closing tag are then appended.
             stx = InStr(lecture, "</NewDataSet>", CompareMethod.Text)           'recherche de la derniere balise
             If stx > 0 Then
-                entete = Left(lecture, stx - 1)                     'recuperation des donn餾s d괻a presentes
+                entete = Left(lecture, stx - 1)                     'recuperation des données déjà presentes
             End If
         Else
             entete = "<?xml version=""1.0"" standalone=""yes""?>" + vbCrLf + "<NewDataSet>" + vbCrLf     'entete
         End If
 
 
-        contenues = entete + vbTab + "<ITEM" + b.ToString + ">" + vbCrLf                        'nouvelle donn괻
+        contenues = entete + vbTab + "<ITEM" + b.ToString + ">" + vbCrLf                        'nouvelle donnée
         contenues += vbTab + vbTab + "<NAME>" + Designation.ToString + "</NAME>" + vbCrLf
         contenues += vbTab + vbTab + "<NOTE>" + System.Security.SecurityElement.Escape(note) + "</NOTE>" + vbCrLf
         ' Now.ToString follows the current culture's date format.

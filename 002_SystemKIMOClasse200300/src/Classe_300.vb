@@ -28,7 +28,6 @@ Partial Public Class Classe_300
 
     'PROGRESS BAR----------------------
     Private MyForm As Windows.Forms.Form
-    Private i As System.Drawing.Image
     Private MyPicture As Bitmap
     Private Sub PB_Handler_Paint(ByVal sender As System.Object, _
                                  ByVal e As System.Windows.Forms.PaintEventArgs)

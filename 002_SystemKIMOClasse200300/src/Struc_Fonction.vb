@@ -1024,7 +1024,7 @@ Public Class Struc_Fonction
                     Me.Source.Capteur(i + 1).LabelPlus.Text = Me.Source.Capteur(j).str_value
                     Exit Sub
                 End If
-            Catch exep As Exception
+            Catch ex As Exception
             End Try
             Try
                 If Me.Adresse = 804 Then
@@ -1040,7 +1040,7 @@ Public Class Struc_Fonction
                     Me.Source.Capteur(i + 1).LabelPlus.Text = Me.Source.Capteur(j).str_value
                     Exit Sub
                 End If
-            Catch exep As Exception
+            Catch ex As Exception
             End Try
             Try
                 If Me.Adresse = 808 Then
@@ -1056,7 +1056,7 @@ Public Class Struc_Fonction
                     Me.Source.Capteur(i + 1).LabelPlus.Text = Me.Source.Capteur(j).str_value
                     Exit Sub
                 End If
-            Catch exep As Exception
+            Catch ex As Exception
             End Try
             Try
                 If Me.Adresse = 1204 Then
@@ -1071,7 +1071,7 @@ Public Class Struc_Fonction
                     Me.Source.Capteur(i + 1).Divise(1)
                     Exit Sub
                 End If
-            Catch exep As Exception
+            Catch ex As Exception
             End Try
             Try
                 If Me.Adresse = 1220 Then
@@ -1084,7 +1084,7 @@ Public Class Struc_Fonction
                     Me.Source.Capteur(i + 1).Divise(2)
                     Exit Sub
                 End If
-            Catch exep As Exception
+            Catch ex As Exception
             End Try
             Try
                 If Me.Adresse = 1236 Then
@@ -1097,7 +1097,7 @@ Public Class Struc_Fonction
                     Me.Source.Capteur(i + 1).Divise(3)
                     Exit Sub
                 End If
-            Catch exep As Exception
+            Catch ex As Exception
             End Try
         End If
         If Me.Is200300 Or Me.isEPK Then
@@ -1113,7 +1113,7 @@ Public Class Struc_Fonction
                     Me.Source.Capteur(i + 1).Divise(1)
                     Exit Sub
                 End If
-            Catch exep As Exception
+            Catch ex As Exception
             End Try
             Try
                 If Me.Adresse = 804 Then
@@ -1125,7 +1125,7 @@ Public Class Struc_Fonction
                     Me.Source.Capteur(i + 1).Divise(2)
                     Exit Sub
                 End If
-            Catch exep As Exception
+            Catch ex As Exception
             End Try
             Try
                 If Me.Adresse = 1608 Or _
@@ -1144,7 +1144,7 @@ Public Class Struc_Fonction
                     Me.Source.Capteur(i - 2).labelplus.text = Me.Source.Capteur(i).labelplus.text
                     Exit Sub
                 End If
-            Catch exep As Exception
+            Catch ex As Exception
             End Try
         End If
     End Sub
