@@ -3,7 +3,6 @@ Imports System.Data.OleDb
 
 Imports System.KIMO
 Imports System.KIMO.Classe_200_300
-Imports System.KIMO.Classe_105
 Imports System.ComponentModel
 
 Imports System.Xml.XPath
@@ -22,7 +21,7 @@ Partial Public Class Main_Frm
         Try
             Dim Region1 As System.Drawing.Region
             Dim Graph As System.Drawing.Graphics
-            Dim cabrio As Long
+            Dim Bit As Long
             Dim changement As Long
 
             ' Called before the empty-designation check, so it runs even when no bit changes.
@@ -32,7 +31,7 @@ Partial Public Class Main_Frm
             Graph = sender.CreateGraphics()
 
             ' Start at the highest of the 15 bits, 2^14 = 16384.
-            cabrio = 2 ^ 14
+            Bit = 2 ^ 14
             ' For example, Tag "1003" selects Code(3). A non-numeric Tag gives Val = 0 and index
             ' -1000, and the Catch below swallows the resulting exception.
             changement = Code(Val(sender.Tag) - 1000)
@@ -40,9 +39,9 @@ Partial Public Class Main_Frm
             ' maps to Path9 instead of Path1, and bit 0 maps to Path1 instead of Path9.
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path9) Else Region1 = New System.Drawing.Region(Path1)
             If Region1.IsVisible(e.X, e.Y) Then
-                ' The test uses cabrio but the change uses a literal power. Both must name the
+                ' The test uses Bit but the change uses a literal power. Both must name the
                 ' same bit, or a click sets one bit and clears another.
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     ' 32767 - 16384 = 16383. This clears bit 14 and also drops any bit above 14.
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 14)
                 Else
@@ -57,11 +56,11 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            ' Integer halving, so cabrio goes 8192, 4096 and so on, down to 1 for bit 0.
-            cabrio = cabrio \ 2
+            ' Integer halving, so Bit goes 8192, 4096 and so on, down to 1 for bit 0.
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path11) Else Region1 = New System.Drawing.Region(Path3)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 13)
                 Else
                     changement = changement + 2 ^ 13
@@ -71,10 +70,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path13) Else Region1 = New System.Drawing.Region(Path5)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 12)
                 Else
                     changement = changement + 2 ^ 12
@@ -84,10 +83,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path8) Else Region1 = New System.Drawing.Region(Path6)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 11)
                 Else
                     changement = changement + 2 ^ 11
@@ -97,10 +96,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path14) Else Region1 = New System.Drawing.Region(Path4)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 10)
                 Else
                     changement = changement + 2 ^ 10
@@ -110,10 +109,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path12) Else Region1 = New System.Drawing.Region(Path2)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 9)
                 Else
                     changement = changement + 2 ^ 9
@@ -123,10 +122,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path10) Else Region1 = New System.Drawing.Region(Path7)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 8)
                 Else
                     changement = changement + 2 ^ 8
@@ -136,11 +135,11 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             ' Path15 is the middle of the mirrored order, so bit 7 uses it for both Gamme values.
             Region1 = New System.Drawing.Region(Path15)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 7)
                 Else
                     changement = changement + 2 ^ 7
@@ -150,10 +149,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path7) Else Region1 = New System.Drawing.Region(Path10)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 6)
                 Else
                     changement = changement + 2 ^ 6
@@ -163,10 +162,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path2) Else Region1 = New System.Drawing.Region(Path12)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 5)
                 Else
                     changement = changement + 2 ^ 5
@@ -176,10 +175,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path4) Else Region1 = New System.Drawing.Region(Path14)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 4)
                 Else
                     changement = changement + 2 ^ 4
@@ -189,10 +188,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path6) Else Region1 = New System.Drawing.Region(Path8)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 3)
                 Else
                     changement = changement + 2 ^ 3
@@ -202,10 +201,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path5) Else Region1 = New System.Drawing.Region(Path13)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 2)
                 Else
                     changement = changement + 2 ^ 2
@@ -215,10 +214,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path3) Else Region1 = New System.Drawing.Region(Path11)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 1)
                 Else
                     changement = changement + 2 ^ 1
@@ -228,10 +227,10 @@ Partial Public Class Main_Frm
             Region1.Dispose()
             Region1 = Nothing
 
-            cabrio = cabrio \ 2
+            Bit = Bit \ 2
             If NG.Gamme = System.KIMO.Classe_200_300.Classe_300.Struct_Gamme.Classe_ATE300 Then Region1 = New System.Drawing.Region(Path1) Else Region1 = New System.Drawing.Region(Path9)
             If Region1.IsVisible(e.X, e.Y) Then
-                If (changement And cabrio) = cabrio Then
+                If (changement And Bit) = Bit Then
                     changement = changement And ((2 ^ 15) - 1 - 2 ^ 0)
                 Else
                     changement = changement + 2 ^ 0
@@ -244,7 +243,7 @@ Partial Public Class Main_Frm
 
             ' Reached only when no exception occurred. Any failure above skips the redraw.
             Rafraichit_LCD(sender)
-        Catch tryerror As Exception
+        Catch ex As Exception
         End Try
     End Sub
 

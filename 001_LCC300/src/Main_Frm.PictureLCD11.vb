@@ -20,13 +20,13 @@ Partial Public Class Main_Frm
     Private Sub PictureLCD11_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD11.MouseDown
         Try
             Dim k As Long
-            Dim clk As Graphics
+            Dim G As Graphics
             Dim R As Region
             '****************************************************************************
             Show_or_Not()
             ' With no designation, no bit changes and the display is not redrawn.
             If NG.Designation = "" Then GoTo LabelFin
-            clk = sender.CreateGraphics
+            G = sender.CreateGraphics
             ' Top bit of the 15-bit code. The mask 32767 below is all 15 bits set.
             k = 16384
             ' Toggles accumulate in this copy. If the click point lies in several overlapping
@@ -294,7 +294,7 @@ Partial Public Class Main_Frm
             End If
             R.Dispose()
             R = Nothing
-            clk.Dispose()
+            G.Dispose()
             ' The redraw happens once, after all 15 segments have been tested, so several toggled
             ' bits show together.
             Rafraichit_LCD(sender)
@@ -317,11 +317,11 @@ LabelFin:
         ' Applies only when "AT" occurs in the designation. IndexOf returns -1 when the text is
         ' absent and 0 when the designation starts with "AT", as ATE300 does.
         If NG.Designation.ToString.IndexOf("AT") >= 0 Then
-            Dim clk As Graphics
+            Dim G As Graphics
             Dim R As Region
             Dim pen As Pen
             '**************************************************************************************
-            clk = sender.CreateGraphics
+            G = sender.CreateGraphics
             ' These paths are used as they stand, without the ATE300 mirroring used for clicks.
             ' Only the outlines are drawn here, so the bit order does not matter.
             R = New Region(Path1)
@@ -332,7 +332,7 @@ LabelFin:
             End If
             ' The outline is drawn for every segment, whether the pointer is inside it or not, so
             ' that a segment left behind by the pointer loses its highlight.
-            clk.DrawPath(pen, Path1)
+            G.DrawPath(pen, Path1)
             pen.Dispose()
             R.Dispose()
             '************************************************************************************** 
@@ -342,7 +342,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path3)
+            G.DrawPath(pen, Path3)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -352,7 +352,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path5)
+            G.DrawPath(pen, Path5)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -362,7 +362,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path6)
+            G.DrawPath(pen, Path6)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -372,7 +372,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path4)
+            G.DrawPath(pen, Path4)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -382,7 +382,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path2)
+            G.DrawPath(pen, Path2)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -392,7 +392,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path7)
+            G.DrawPath(pen, Path7)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -403,7 +403,7 @@ LabelFin:
                 pen = New Pen(ColorBorderOff)
             End If
             ' Path15 takes part in the hover the same way as the other segments.
-            clk.DrawPath(pen, Path15)
+            G.DrawPath(pen, Path15)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -413,7 +413,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path10)
+            G.DrawPath(pen, Path10)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -423,7 +423,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path12)
+            G.DrawPath(pen, Path12)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -433,7 +433,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path14)
+            G.DrawPath(pen, Path14)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -443,7 +443,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path8)
+            G.DrawPath(pen, Path8)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -453,7 +453,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path13)
+            G.DrawPath(pen, Path13)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -463,7 +463,7 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path11)
+            G.DrawPath(pen, Path11)
             pen.Dispose()
             R.Dispose()
             '**************************************************************************************
@@ -473,10 +473,10 @@ LabelFin:
             Else
                 pen = New Pen(ColorBorderOff)
             End If
-            clk.DrawPath(pen, Path9)
+            G.DrawPath(pen, Path9)
             pen.Dispose()
             R.Dispose()
-            clk.Dispose()
+            G.Dispose()
             '**************************************************************************************
             Rafraichit_LCD(PictureLCD9)
             Rafraichit_LCD(PictureLCD10)

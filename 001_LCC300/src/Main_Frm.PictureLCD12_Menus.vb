@@ -15,18 +15,18 @@ Partial Public Class Main_Frm
             If NG.Designation = "" Then Exit Sub
 
             Dim g As Graphics = sender.CreateGraphics
-            Dim p As Long
+            Dim Bit As Long
             Dim Region As Region
-            Dim top As Long
+            Dim Valeur As Long
 
             ' Fifteen masks run from &H4000 down to 1, halving before each test. Each mask belongs
             ' to one segment outline, and removing a step shifts every later bit onto the wrong
             ' segment.
-            p = &H4000
+            Bit = &H4000
             ' Tags are expected to be 1000 plus the digit index. A Tag of 1003 reads Code(3). A
             ' non-numeric Tag makes Val return 0, which gives an index of -1000, and the resulting
             ' exception is swallowed below.
-            top = Code(Val(sender.Tag) - 1000)
+            Valeur = Code(Val(sender.Tag) - 1000)
 
             ' The two ranges walk the same fifteen outlines in opposite order, so each bit lands
             ' on the mirrored segment. Path9 gets bit &H4000 in the ATE300 range and bit 1 otherwise.
@@ -36,255 +36,255 @@ Partial Public Class Main_Frm
             Else
                 Region = New Region(Path1)
             End If
-            ' All fifteen tests run on every click and top carries forward. A point inside two
+            ' All fifteen tests run on every click and Valeur carries forward. A point inside two
             ' overlapping outlines toggles both bits.
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
+                If (Valeur And Bit) = Bit Then
                     ' 32767 is &H7FFF, so clearing a bit also drops anything above bit 14. For
-                    ' example, top = &H4001 with p = &H4000 gives &H0001.
-                    top = top And (32767 - p)
+                    ' example, Valeur = &H4001 with Bit = &H4000 gives &H0001.
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    ' The bit is known to be clear here, so adding p just sets it and cannot carry
+                    ' The bit is known to be clear here, so adding Bit just sets it and cannot carry
                     ' into the next bit.
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path11)
             Else
                 Region = New Region(Path3)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path13)
             Else
                 Region = New Region(Path5)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path8)
             Else
                 Region = New Region(Path6)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path14)
             Else
                 Region = New Region(Path4)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path12)
             Else
                 Region = New Region(Path2)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path10)
             Else
                 Region = New Region(Path7)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             ' Path15 is the only outline shared by both ranges, and it always carries bit &H80.
             Region = New Region(Path15)
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path7)
             Else
                 Region = New Region(Path10)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path2)
             Else
                 Region = New Region(Path12)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path4)
             Else
                 Region = New Region(Path14)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path6)
             Else
                 Region = New Region(Path8)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path5)
             Else
                 Region = New Region(Path13)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path3)
             Else
                 Region = New Region(Path11)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
 
-            p = p \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Region = New Region(Path1)
             Else
                 Region = New Region(Path9)
             End If
             If Region.IsVisible(e.X, e.Y) Then
-                If (top And p) = p Then
-                    top = top And (32767 - p)
+                If (Valeur And Bit) = Bit Then
+                    Valeur = Valeur And (32767 - Bit)
                 Else
-                    top += p
+                    Valeur += Bit
                 End If
-                Code(Val(sender.Tag) - 1000) = top
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Region.Dispose()
             Region = Nothing
@@ -326,8 +326,8 @@ Partial Public Class Main_Frm
     End Sub
 
     Private Sub MenuActivation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuActivation.Click
-        Dim Qqch As New FrmActivation(Me, Resource)
-        If Qqch.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        Dim FrmAct As New FrmActivation(Me, Resource)
+        If FrmAct.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' The read prompt appears only when a sensor answers on the current ComPort after a
             ' confirmed activation.
             If NG.Presence_Capteur(Me.ComPort) Then
@@ -337,7 +337,7 @@ Partial Public Class Main_Frm
                 End If
             End If
         End If
-        Qqch.Dispose()
+        FrmAct.Dispose()
     End Sub
     Private Sub BpAjust_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
@@ -426,10 +426,10 @@ Partial Public Class Main_Frm
                 ' Reading sensor 8 is used only as a presence test before the measurement window
                 ' opens.
                 If .Read_Capteur(8, Chanel) Then
-                    Dim Test = New FrmMesures(Me.NG, Resource)
-                    Test.Text = Me.NG.Designation
-                    Test.ShowDialog()
-                    Test.Dispose()
+                    Dim FrmMes = New FrmMesures(Me.NG, Resource)
+                    FrmMes.Text = Me.NG.Designation
+                    FrmMes.ShowDialog()
+                    FrmMes.Dispose()
                 Else
                     MsgBox(Resource.GetObject("Txt_DLL_ReadError"), MsgBoxStyle.Exclamation)
                 End If

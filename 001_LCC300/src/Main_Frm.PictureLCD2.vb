@@ -1,4 +1,3 @@
-Imports LCC300.Param
 Imports Microsoft.Win32
 Imports System.Windows.Forms.TabControl
 Imports System.KIMO.Classe_200_300
@@ -201,10 +200,10 @@ Partial Public Class Main_Frm
             Mask = 16384
 
             Dim MyRegion As System.Drawing.Region
-            Dim Offset As Long
-            ' The code is copied into Offset once. Every toggle updates Offset and writes it back
+            Dim Valeur As Long
+            ' The code is copied into Valeur once. Every toggle updates Valeur and writes it back
             ' at once, so several hits in one click build on each other.
-            Offset = Code(Val(sender.Tag) - 1000)
+            Valeur = Code(Val(sender.Tag) - 1000)
 
             ' ATE300 reverses the segment-to-bit mapping. Non-ATE300 maps Path1, 3, 5, 6, 4, 2, 7,
             ' 15, 10, 12, 14, 8, 13, 11, 9 to bits 14 down to 0. ATE300 uses the same list
@@ -217,9 +216,9 @@ Partial Public Class Main_Frm
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
                 ' &H7FFF minus Mask is the 15-bit complement of the mask, so the And clears only
                 ' this bit. Adding Mask sets it, because the bit is known to be clear. For
-                ' example, with Offset 5 and Mask 4: 5 And 32763 = 1, and 1 + 4 = 5.
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                ' example, with Valeur 5 and Mask 4: 5 And 32763 = 1, and 1 + 4 = 5.
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -233,8 +232,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path3)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -247,8 +246,8 @@ Partial Public Class Main_Frm
             End If
 
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -260,8 +259,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path6)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -274,8 +273,8 @@ Partial Public Class Main_Frm
             End If
 
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -288,8 +287,8 @@ Partial Public Class Main_Frm
             End If
 
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -301,8 +300,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path7)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -312,8 +311,8 @@ Partial Public Class Main_Frm
             ' in both ranges and needs no Gamme test.
             MyRegion = New Region(Path15)
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -325,8 +324,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path10)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -338,8 +337,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path12)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -351,8 +350,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path14)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -364,8 +363,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path8)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -377,8 +376,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path13)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -390,8 +389,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path11)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()
@@ -403,8 +402,8 @@ Partial Public Class Main_Frm
                 MyRegion = New Region(Path9)
             End If
             If MyRegion.IsVisible(CSng(e.X), CSng(e.Y)) Then
-                If (Offset And Mask) = Mask Then Offset = Offset And (&H7FFFL - Mask) Else Offset = Offset + Mask
-                Code(Val(sender.Tag) - 1000) = Offset
+                If (Valeur And Mask) = Mask Then Valeur = Valeur And (&H7FFFL - Mask) Else Valeur = Valeur + Mask
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
 
             MyRegion.Dispose()

@@ -25,47 +25,47 @@ Partial Public Class Main_Frm
                 Exit Sub
             End If
 
-            Dim DI As Graphics = sender.CreateGraphics()
-            ' RZ starts at bit 14 (16384) and is halved before each following test. It reaches bit
+            Dim G As Graphics = sender.CreateGraphics()
+            ' Bit starts at bit 14 (16384) and is halved before each following test. It reaches bit
             ' 0 (1) on the fifteenth and last test, so the order of the tests fixes which path
             ' owns which bit.
-            Dim RZ As Long = &H4000
-            ' Res is read once and carried through all fifteen tests. If the click falls inside
+            Dim Bit As Long = &H4000
+            ' Valeur is read once and carried through all fifteen tests. If the click falls inside
             ' several overlapping paths, each of those bits toggles, and the stored code keeps
             ' every earlier toggle.
-            Dim Res As Long = Code(Val(sender.Tag) - 1000)
+            Dim Valeur As Long = Code(Val(sender.Tag) - 1000)
 
             ' ATE300 models number the segments in mirror order. Bit k uses the path that bit 14 - k
             ' uses on other models, for example bit 14 is Path9 here and Path1 otherwise.
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path9)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    ' If the bit is set, the mask 32767 - RZ clears it and also drops anything
-                    ' above bit 14. Otherwise adding RZ sets it, because the bit is known to be
-                    ' clear. Example: Res = 16385, RZ = 16384 gives 16385 And 16383 = 1.
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    ' If the bit is set, the mask 32767 - Bit clears it and also drops anything
+                    ' above bit 14. Otherwise adding Bit sets it, because the bit is known to be
+                    ' clear. Example: Valeur = 16385, Bit = 16384 gives 16385 And 16383 = 1.
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path1)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
 
             End If
 
-            RZ = RZ \ 2
+            Bit = Bit \ 2
 
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path11)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
@@ -73,21 +73,21 @@ Partial Public Class Main_Frm
             Else
                 Dim Reg As New System.Drawing.Region(Path3)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
 
             End If
 
-            RZ = RZ \ 2
+            Bit = Bit \ 2
 
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path13)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
@@ -95,8 +95,8 @@ Partial Public Class Main_Frm
             Else
                 Dim Reg As New System.Drawing.Region(Path5)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
@@ -104,13 +104,13 @@ Partial Public Class Main_Frm
             End If
 
 
-            RZ = RZ \ 2
+            Bit = Bit \ 2
 
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path8)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
@@ -118,8 +118,8 @@ Partial Public Class Main_Frm
             Else
                 Dim Reg As New System.Drawing.Region(Path6)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
@@ -127,13 +127,13 @@ Partial Public Class Main_Frm
             End If
 
 
-            RZ = RZ \ 2
+            Bit = Bit \ 2
 
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path14)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
@@ -141,19 +141,19 @@ Partial Public Class Main_Frm
             Else
                 Dim Reg As New System.Drawing.Region(Path4)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
 
-            RZ = RZ \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path12)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
@@ -161,48 +161,48 @@ Partial Public Class Main_Frm
             Else
                 Dim Reg As New System.Drawing.Region(Path2)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
 
 
-            RZ = RZ \ 2
+            Bit = Bit \ 2
 
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
 
                 Dim Reg As New System.Drawing.Region(Path10)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path7)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
 
 
-            RZ = RZ \ 2
+            Bit = Bit \ 2
             ' Path15 is bit 7 on every model: it is the centre of the mirror, so it needs no ATE300
             ' branch.
             Dim Reg1 As New System.Drawing.Region(Path15)
             If Reg1.IsVisible(e.X, e.Y) Then
-                If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                Code(Val(sender.Tag) - 1000) = Res
+                If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                Code(Val(sender.Tag) - 1000) = Valeur
             End If
             Reg1.Dispose()
             Reg1 = Nothing
 
-            RZ = RZ \ 2
+            Bit = Bit \ 2
 
             ' From bit 6 down, the ATE300 and other branches reuse the paths of bits 8 to 14 in
             ' swapped roles, completing the mirror.
@@ -210,130 +210,130 @@ Partial Public Class Main_Frm
 
                 Dim Reg As New System.Drawing.Region(Path7)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path10)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
 
-            RZ = RZ \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path2)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path12)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
-            RZ = RZ \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path4)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path14)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
-            RZ = RZ \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path6)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path8)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
-            RZ = RZ \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path5)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path13)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
-            RZ = RZ \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path3)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path11)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
-            RZ = RZ \ 2
+            Bit = Bit \ 2
             If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
                 Dim Reg As New System.Drawing.Region(Path1)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             Else
                 Dim Reg As New System.Drawing.Region(Path9)
                 If Reg.IsVisible(e.X, e.Y) Then
-                    If (Res And RZ) = RZ Then Res = Res And (32767 - RZ) Else Res = Res + RZ
-                    Code(Val(sender.Tag) - 1000) = Res
+                    If (Valeur And Bit) = Bit Then Valeur = Valeur And (32767 - Bit) Else Valeur = Valeur + Bit
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Reg.Dispose()
                 Reg = Nothing
             End If
-            DI.Dispose()
+            G.Dispose()
 
             ' The redraw comes once, after all fifteen tests, so several toggled bits appear
             ' together.
@@ -354,7 +354,7 @@ Partial Public Class Main_Frm
         ' Only designations containing "AT", such as ATE300, get hover borders.
         If NG.Designation.ToString.IndexOf("AT") >= 0 Then
 
-            Dim DI As Graphics = sender.CreateGraphics()
+            Dim G As Graphics = sender.CreateGraphics()
             Dim STYLO As Pen
             Dim Rg As Region
 
@@ -371,7 +371,7 @@ Partial Public Class Main_Frm
             ' The borders are drawn straight onto the control surface, so the next repaint of the
             ' control covers them until the mouse moves again. Where paths share an edge, the path
             ' drawn later wins.
-            DI.DrawPath(STYLO, Path1)
+            G.DrawPath(STYLO, Path1)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -383,7 +383,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path3)
+            G.DrawPath(STYLO, Path3)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -394,7 +394,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path5)
+            G.DrawPath(STYLO, Path5)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -405,7 +405,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path6)
+            G.DrawPath(STYLO, Path6)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -416,7 +416,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path4)
+            G.DrawPath(STYLO, Path4)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -427,7 +427,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path2)
+            G.DrawPath(STYLO, Path2)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -438,7 +438,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path7)
+            G.DrawPath(STYLO, Path7)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -449,7 +449,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path15)
+            G.DrawPath(STYLO, Path15)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -460,7 +460,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path10)
+            G.DrawPath(STYLO, Path10)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -471,7 +471,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path12)
+            G.DrawPath(STYLO, Path12)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -482,7 +482,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path14)
+            G.DrawPath(STYLO, Path14)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -493,7 +493,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path8)
+            G.DrawPath(STYLO, Path8)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -504,7 +504,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path13)
+            G.DrawPath(STYLO, Path13)
             STYLO.Dispose()
             Rg.Dispose()
 
@@ -515,7 +515,7 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path11)
+            G.DrawPath(STYLO, Path11)
             STYLO.Dispose()
             Rg.Dispose()
             Rg = New Region(Path9)
@@ -525,10 +525,10 @@ Partial Public Class Main_Frm
             Else
                 STYLO = New Pen(ColorBorderOff)
             End If
-            DI.DrawPath(STYLO, Path9)
+            G.DrawPath(STYLO, Path9)
             STYLO.Dispose()
             Rg.Dispose()
-            DI.Dispose()
+            G.Dispose()
 
             ' These three displays are refreshed on every move over this display, whether or not a
             ' segment is hit.

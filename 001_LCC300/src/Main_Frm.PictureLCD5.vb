@@ -21,7 +21,7 @@ Partial Public Class Main_Frm
         Dim MyGraph As Graphics
         Dim MyRegion As Region
         Dim j As Int64
-        Dim Curseur As Int64
+        Dim Valeur As Int64
 
         Try
             Show_or_Not()
@@ -31,7 +31,7 @@ Partial Public Class Main_Frm
                 j = &H4000
                 ' The Tag must parse to 1000 plus a valid index into Code. Otherwise the lookup
                 ' throws, the empty Catch ends the handler, and the picture is not redrawn.
-                Curseur = Code(Val(sender.Tag) - 1000)    'Take 1000 out of the identifiant PictureBox
+                Valeur = Code(Val(sender.Tag) - 1000)    'Take 1000 out of the identifiant PictureBox
 
                 ' On the 300C range the path order is the exact reverse of the other models
                 ' (9,11,13,8,14,12,10,15,7,2,4,6,5,3,1 against
@@ -47,16 +47,16 @@ Partial Public Class Main_Frm
                     ' Clearing masks with 32767 - j rather than Not j, so it also drops any bit
                     ' above bit 14. Worked example: j = &H4000 gives 32767 - 16384 = 16383, so a
                     ' code of 16385 becomes 1.
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
                         ' Adding j acts as setting the bit only because the test above proved the
                         ' bit was clear.
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
                     ' The code is written back after each hit, so a later exception in this
                     ' handler keeps the toggles already made.
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -68,12 +68,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path3)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -84,12 +84,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path5)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -100,12 +100,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path6)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -116,12 +116,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path4)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -132,12 +132,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path2)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -148,12 +148,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path7)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -162,12 +162,12 @@ Partial Public Class Main_Frm
                 ' layout test is made for it.
                 MyRegion = New Region(Path15)
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -181,12 +181,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path10)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -197,12 +197,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path12)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -213,12 +213,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path14)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -229,12 +229,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path8)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -245,12 +245,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path13)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -261,12 +261,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path11)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing
@@ -277,12 +277,12 @@ Partial Public Class Main_Frm
                     MyRegion = New Region(Path9)
                 End If
                 If MyRegion.IsVisible(e.X, e.Y) Then         'the mouse cursor is in the region MyRegion
-                    If (Curseur And j) = j Then
-                        Curseur = Curseur And (32767 - j)
+                    If (Valeur And j) = j Then
+                        Valeur = Valeur And (32767 - j)
                     Else
-                        Curseur = Curseur + j
+                        Valeur = Valeur + j
                     End If
-                    Code(Val(sender.Tag) - 1000) = Curseur
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 MyRegion.Dispose()
                 MyRegion = Nothing

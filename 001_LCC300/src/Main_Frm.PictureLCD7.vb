@@ -37,9 +37,9 @@ Partial Public Class Main_Frm
                 ' 6, 5, 3, 1) is the exact reverse of the order for other ranges. Path15 sits on
                 ' &H80 in both.
                 Dim Bitmask As Long = &H4000
-                ' Val reads the Tag as a number, so Tag "1003" selects Code(3). IndexLCD is a
+                ' Val reads the Tag as a number, so Tag "1003" selects Code(3). Valeur is a
                 ' working copy that is written back only when a zone is hit.
-                Dim IndexLCD As Long = Code(Val(sender.Tag) - 1000)
+                Dim Valeur As Long = Code(Val(sender.Tag) - 1000)
 
                 Dim Zone As Region
                 If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
@@ -53,14 +53,14 @@ Partial Public Class Main_Frm
                 ' Or only because the bit was just tested as zero. Example: 5 with mask 4 becomes
                 ' 5 And 32763 = 1, and 1 with mask 4 becomes 5.
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
+                    If ((Valeur And Bitmask) = Bitmask) Then
                         ' 32767 is &H7FFF, so clearing a bit also drops any bit above 14 from the
                         ' stored code.
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -68,7 +68,7 @@ Partial Public Class Main_Frm
                 '--------------------------------------------------------------
                 Bitmask = Bitmask \ 2
 
-                ' Each test reads the IndexLCD already updated by the tests before it. The bits
+                ' Each test reads the Valeur already updated by the tests before it. The bits
                 ' never overlap, so one toggle cannot change another zone's result. A point inside
                 ' two overlapping paths toggles both bits.
                 If (NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300) Then
@@ -78,12 +78,12 @@ Partial Public Class Main_Frm
                 End If
 
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -97,12 +97,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path5)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -115,12 +115,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path6)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -133,12 +133,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path4)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -151,12 +151,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path2)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -169,12 +169,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path7)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -183,12 +183,12 @@ Partial Public Class Main_Frm
                 ' Bit &H80 tests Path15 for every range, so no range test is needed here.
                 Zone = New Region(Path15)
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -200,12 +200,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path10)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -218,12 +218,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path12)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -236,12 +236,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path14)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -254,12 +254,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path8)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -272,12 +272,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path13)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -290,12 +290,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path11)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing
@@ -308,12 +308,12 @@ Partial Public Class Main_Frm
                     Zone = New Region(Path9)
                 End If
                 If Zone.IsVisible(e.X, e.Y) Then
-                    If ((IndexLCD And Bitmask) = Bitmask) Then
-                        IndexLCD = IndexLCD And (32767 - Bitmask)
+                    If ((Valeur And Bitmask) = Bitmask) Then
+                        Valeur = Valeur And (32767 - Bitmask)
                     Else
-                        IndexLCD = IndexLCD + Bitmask
+                        Valeur = Valeur + Bitmask
                     End If
-                    Code(Val(sender.Tag) - 1000) = IndexLCD
+                    Code(Val(sender.Tag) - 1000) = Valeur
                 End If
                 Zone.Dispose()
                 Zone = Nothing

@@ -1,10 +1,5 @@
 Imports System.Timers
 Imports System.KIMO.Classe_200_300
-Imports System.KIMO.Classe_Sys
-
-Imports LCC300.Send_Config_Form
-Imports LCC300.Parametre_Instrument_Form
-Imports LCC300.General_Form
 
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Graphics
@@ -20,9 +15,9 @@ Partial Public Class Main_Frm
     ''' swallowed, and the click changes nothing from that point on.
     ''' </summary>
     Private Sub PictureLCD8_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD8.MouseDown
-        Dim _PaintPicture As Graphics
-        Dim _Touch As Long
-        Dim _Quad As System.Drawing.Region
+        Dim G As Graphics
+        Dim Bit As Long
+        Dim MyRegion As System.Drawing.Region
         Dim tmp As Long
         Try
 
@@ -30,34 +25,32 @@ Partial Public Class Main_Frm
             ' Segment editing only happens when a designation is set. Otherwise the click is
             ' ignored.
             If NG.Designation <> "" Then
-                'Graphic
-                _PaintPicture = sender.CreateGraphics
+                G = sender.CreateGraphics
 
                 ' Start at bit 14 (16384) and halve after each outline. The 15 tests then cover
                 ' 16384, 8192, ... down to 1, one bit per path.
-                _Touch = 16384
-                'Touch
+                Bit = 16384
                 tmp = Code(Val(sender.Tag) - 1000)
 
                 ' For ATE300 the path order is the exact reverse of the other ranges. Bit 14 is
                 ' Path9 there and Path1 otherwise, and bit 0 is Path1 there and Path9 otherwise.
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path9)
+                    MyRegion = New Region(Path9)
                 Else
-                    _Quad = New Region(Path1)
+                    MyRegion = New Region(Path1)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
                     ' A set bit is cleared and a clear bit is added. Adding only when the bit is
                     ' clear acts like Or, so it never carries into a neighbouring bit.
-                    If (tmp And _Touch) = _Touch Then
+                    If (tmp And Bit) = Bit Then
                         ' Subtracting the bit from &H7FFF clears it and also drops any bit above
                         ' 14. For example, 16384 gives the mask &H3FFF and 8192 gives &H5FFF.
-                        tmp = tmp And (&H7FFF - _Touch)
+                        tmp = tmp And (&H7FFF - Bit)
 
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
 
                     End If
                     ' Written back at once. If outlines overlap at the click point, each one
@@ -66,330 +59,330 @@ Partial Public Class Main_Frm
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
                 ' Move to the next lower bit for the next outline.
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path11)
+                    MyRegion = New Region(Path11)
                 Else
-                    _Quad = New Region(Path3)
+                    MyRegion = New Region(Path3)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path13)
+                    MyRegion = New Region(Path13)
                 Else
-                    _Quad = New Region(Path5)
+                    MyRegion = New Region(Path5)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path8)
+                    MyRegion = New Region(Path8)
                 Else
-                    _Quad = New Region(Path6)
+                    MyRegion = New Region(Path6)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path14)
+                    MyRegion = New Region(Path14)
                 Else
-                    _Quad = New Region(Path4)
+                    MyRegion = New Region(Path4)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path12)
+                    MyRegion = New Region(Path12)
                 Else
-                    _Quad = New Region(Path2)
+                    MyRegion = New Region(Path2)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path10)
+                    MyRegion = New Region(Path10)
                 Else
-                    _Quad = New Region(Path7)
+                    MyRegion = New Region(Path7)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 ' Path15 is not swapped for ATE300. It holds the middle bit (128) of the mirrored
                 ' order, so it maps to the same bit either way.
-                _Quad = New Region(Path15)
+                MyRegion = New Region(Path15)
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path7)
+                    MyRegion = New Region(Path7)
                 Else
-                    _Quad = New Region(Path10)
+                    MyRegion = New Region(Path10)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path2)
+                    MyRegion = New Region(Path2)
                 Else
-                    _Quad = New Region(Path12)
+                    MyRegion = New Region(Path12)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path4)
+                    MyRegion = New Region(Path4)
                 Else
-                    _Quad = New Region(Path14)
+                    MyRegion = New Region(Path14)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path6)
+                    MyRegion = New Region(Path6)
                 Else
-                    _Quad = New Region(Path8)
+                    MyRegion = New Region(Path8)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path5)
+                    MyRegion = New Region(Path5)
                 Else
-                    _Quad = New Region(Path13)
+                    MyRegion = New Region(Path13)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path3)
+                    MyRegion = New Region(Path3)
                 Else
-                    _Quad = New Region(Path11)
+                    MyRegion = New Region(Path11)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
+                MyRegion.Dispose()
+                MyRegion = Nothing
 
-                _Touch = _Touch \ 2
+                Bit = Bit \ 2
 
                 If NG.Gamme = Classe_300.Struct_Gamme.Classe_ATE300 Then
-                    _Quad = New Region(Path1)
+                    MyRegion = New Region(Path1)
                 Else
-                    _Quad = New Region(Path9)
+                    MyRegion = New Region(Path9)
                 End If
 
-                If _Quad.IsVisible(e.X, e.Y) Then
+                If MyRegion.IsVisible(e.X, e.Y) Then
 
-                    If (tmp And _Touch) = _Touch Then
-                        tmp = tmp And (&H7FFF - _Touch)
+                    If (tmp And Bit) = Bit Then
+                        tmp = tmp And (&H7FFF - Bit)
                     Else
-                        tmp = tmp + _Touch
+                        tmp = tmp + Bit
                     End If
 
                     Code(Val(sender.Tag) - 1000) = tmp
 
                 End If
 
-                _Quad.Dispose()
-                _Quad = Nothing
-                _PaintPicture.Dispose()
+                MyRegion.Dispose()
+                MyRegion = Nothing
+                G.Dispose()
 
                 ' The digit is redrawn once, after all 15 tests, so it shows the final code rather
                 ' than an intermediate one.
@@ -409,9 +402,9 @@ Partial Public Class Main_Frm
     ''' stored here. There is no exception handling, so a failure in this handler propagates.
     ''' </summary>
     Private Sub PictureLCD9_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureLCD9.MouseMove
-        Dim _PaintPicture As Graphics
-        Dim _Quad As System.Drawing.Region
-        Dim _Pen As System.Drawing.Pen
+        Dim G As Graphics
+        Dim MyRegion As System.Drawing.Region
+        Dim myPen As System.Drawing.Pen
 
         Show_or_Not()
 
@@ -419,161 +412,160 @@ Partial Public Class Main_Frm
         ' ATE300 does, so hover drawing happens whenever the designation contains "AT".
         If NG.Designation.ToString.IndexOf("AT") >= 0 Then
 
-            'Graphic
-            _PaintPicture = sender.CreateGraphics
+            G = sender.CreateGraphics
 
             ' Every outline is redrawn on each move. An outline the pointer has just left is
             ' therefore painted back in the Off colour.
-            _Quad = New Region(Path1)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path1)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path1)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path1)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path3)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path3)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path3)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path3)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path5)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path5)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path5)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path5)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path6)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path6)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path6)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path6)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path4)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path4)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path4)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path4)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path2)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path2)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path2)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path2)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path7)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path7)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path7)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path7)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path15)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path15)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path15)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path15)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path10)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path10)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path10)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path10)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path12)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path12)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path12)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path12)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path14)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path14)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path14)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path14)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path8)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path8)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path8)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path8)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path13)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path13)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path13)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path13)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path11)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path11)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path11)
-            _Pen.Dispose()
-            _Quad.Dispose()
+            G.DrawPath(myPen, Path11)
+            myPen.Dispose()
+            MyRegion.Dispose()
 
-            _Quad = New Region(Path9)
-            If _Quad.IsVisible(e.X, e.Y) Then
-                _Pen = New Pen(ColorBorderOn)
+            MyRegion = New Region(Path9)
+            If MyRegion.IsVisible(e.X, e.Y) Then
+                myPen = New Pen(ColorBorderOn)
             Else
-                _Pen = New Pen(ColorBorderOff)
+                myPen = New Pen(ColorBorderOff)
             End If
-            _PaintPicture.DrawPath(_Pen, Path9)
-            _Pen.Dispose()
-            _Quad.Dispose()
-            _PaintPicture.Dispose()
+            G.DrawPath(myPen, Path9)
+            myPen.Dispose()
+            MyRegion.Dispose()
+            G.Dispose()
 
             ' After the borders are drawn, the neighbouring digits 10 to 12 are refreshed.
             ' PictureLCD9 itself is not passed here.

@@ -35,7 +35,7 @@ Partial Public Class Main_Frm
 				' The Tag of the picture box must be a number of at least 1000, because Tag minus
 				' 1000 is the index into Code. Any other Tag makes the index out of range, and the
 				' empty Catch swallows that, so the click does nothing.
-				Dim I As Long = Code(Val(sender.Tag) - 1000)
+				Dim Valeur As Long = Code(Val(sender.Tag) - 1000)
 				' For the ATE300 range, the segments are read in the reverse path order of other
 				' ranges. Path9 takes bit 14 here and bit 0 otherwise, and Path15 keeps bit 7 in
 				' both, so a change to one order must be mirrored in the other.
@@ -46,19 +46,19 @@ Partial Public Class Main_Frm
 				End If
 
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
+					If (Valeur And Puissance) = Puissance Then
 						' Clearing masks with &H7FFF minus the bit, which also drops any bit above
-						' bit 14. For example, with I = 16384 a second click gives 16384 And 16383
+						' bit 14. For example, with Valeur = 16384 a second click gives 16384 And 16383
 						' = 0.
-						I = (I And (&H7FFF - Puissance))
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
 						' Adding is only reached when the bit is clear, so it cannot carry into a
 						' neighbouring bit.
-						I += Puissance
+						Valeur += Puissance
 					End If
 					' Code is written after each hit, so a failure later in this handler still
 					' leaves the earlier toggles stored.
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -70,12 +70,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path3)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -87,12 +87,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path5)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -104,12 +104,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path6)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -121,12 +121,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path4)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -138,12 +138,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path2)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -155,12 +155,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path7)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -170,12 +170,12 @@ Partial Public Class Main_Frm
 				' range test here.
 				Region = New Drawing.Region(Path15)
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -187,12 +187,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path10)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -204,12 +204,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path12)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -221,12 +221,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path14)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -238,12 +238,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path8)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -255,12 +255,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path13)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -272,12 +272,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path11)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
@@ -290,12 +290,12 @@ Partial Public Class Main_Frm
 					Region = New Drawing.Region(Path9)
 				End If
 				If Region.IsVisible(e.X, e.Y) Then
-					If (I And Puissance) = Puissance Then
-						I = (I And (&H7FFF - Puissance))
+					If (Valeur And Puissance) = Puissance Then
+						Valeur = (Valeur And (&H7FFF - Puissance))
 					Else
-						I += Puissance
+						Valeur += Puissance
 					End If
-					Code(Val(sender.Tag) - 1000) = I
+					Code(Val(sender.Tag) - 1000) = Valeur
 				End If
 				Region.Dispose()
 				Region = Nothing
