@@ -2,13 +2,11 @@ Imports System.KIMO
 Public Class Ajust_Frm
     Inherits System.Windows.Forms.Form
 
-    Dim frm2 As System.Windows.Forms.Form
     Dim NG As New Classe_200_300.Protocole_200_300
     Dim Ref_Form As System.Windows.Forms.Form
     Dim Gamme%
     Dim Type%
     Dim Resource As System.Resources.ResourceManager
-    Dim FirstCpt#   ' Compteur du premier point de pression en mode SPI
     Sub New(ByVal frm As System.Windows.Forms.Form, ByVal Res As System.Resources.ResourceManager)
         MyBase.New()
         Ref_Form = frm
@@ -97,7 +95,6 @@ Public Class Ajust_Frm
         Dim i As Byte
         Dim reponse$
         Dim desim, desimv As Char
-        Dim a#
         Dim tmpstr$() = {"-40°C", "-20°C", "0°C", "20°C", "50°C", "80°C", "120°C", "180°C"}
 
         '
@@ -185,7 +182,6 @@ Public Class Ajust_Frm
         Dim Saisie(10) As Integer
         Dim Offsets(10) As Integer
         Dim i As Byte
-        Dim j As Byte
         Dim cpt As Long
         Dim cptmin As Long
         Dim SPI(3, 10) As String
@@ -194,7 +190,6 @@ Public Class Ajust_Frm
         Dim a#
         Dim test As Integer
         Dim RangeSPI As Integer
-        Dim CptPA As Integer
 
 
         SPI(0, 0) = Resource.GetObject("Txt_Ajust_AutoZ") : SPI(0, 1) = "900" : SPI(0, 2) = "750" : SPI(0, 3) = "500" : SPI(0, 4) = "200" : SPI(0, 5) = "100" : SPI(0, 6) = "-100" : SPI(0, 7) = "-200" : SPI(0, 8) = "-500" : SPI(0, 9) = "-750" : SPI(0, 10) = "-900"
@@ -342,7 +337,6 @@ Suite:
     Private Function Ajuste_Pression_200(ByVal typ%)
         Dim i%
         Dim Saisie%()
-        Dim cpum As String
         Dim reponse$
         Dim cpt&, cpt0&
         Dim x As Integer
@@ -406,7 +400,6 @@ Suite:
         Dim cpm As String
         Dim reponse$
         Dim cpt As Long
-        Dim cpm2 As Integer
         Dim unite As String
         Dim i As Integer
         Dim desim As Char
@@ -482,14 +475,12 @@ Suite:
     Private Function Ajuste_Sortie_Analogic()
         Dim pente!
         Dim OffsetV&, OffsetA&
-        Dim Vmin!, Vmax!, Amin!, Amax&
-        Dim D0%, D20%, D4%
+        Dim Vmin!, Vmax!
+        Dim D0%
         Dim reponse As String
-        Dim xa, xb!
         Dim ox!
         Dim temp As String
         Dim x%
-        Dim trace As Boolean
         Dim desim As String
         Dim A%
 
@@ -792,9 +783,6 @@ Suite:
 
     Private Function Find()
         Dim x%
-        Dim value%
-        Dim reponse$
-        Dim PressureType As Integer, RangeSPI As Integer
 
         GroupBox1.Visible = True
         GroupBox2.Visible = False

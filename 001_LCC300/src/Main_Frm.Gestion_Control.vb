@@ -4,9 +4,6 @@ Option Explicit On
 Imports System.drawing.printing
 Imports System.KIMO
 Imports System.KIMO.Classe_200_300
-Imports system.KIMO.ClassPalette
-Imports System.KIMO.Classe_Saveformat
-Imports System.KIMO.Classe_Unites
 Partial Public Class Main_Frm
     Inherits System.Windows.Forms.Form
 
@@ -41,7 +38,6 @@ Partial Public Class Main_Frm
         'obj : Container où les commandes seront créées (par exemple : Trame)
         Dim i As Integer
         Dim b As Boolean
-        Dim e As Exception
         b = True
         Try
             If obj.GetType Is GetType(GroupBox) Then

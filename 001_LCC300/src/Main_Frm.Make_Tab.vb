@@ -8,7 +8,6 @@ Imports System.Resources
 Imports System.Threading
 Imports System.Math
 Imports System.Runtime.Serialization.Formatters.Binary
-Imports System.KIMO.Sub_Standards
 
 Partial Public Class Main_Frm
     Inherits System.Windows.Forms.Form

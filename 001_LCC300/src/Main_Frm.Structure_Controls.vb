@@ -1,5 +1,4 @@
 Imports System.IO.Ports
-Imports LCC300.Langues
 Imports System.Drawing.Drawing2D
 Imports System.KIMO.Classe_200_300.Classe_300
 
@@ -255,7 +254,7 @@ Partial Public Class Main_Frm
             GB501.Tag = "501"
 
             ' Only this branch gives GB502 a code.
-            GB502.Tag = "503" ' nombre task querty
+            GB502.Tag = "503"
             GB600.Tag = ""
             GB602.Tag = "" 'heure DO
             GB603.Tag = ""

@@ -186,11 +186,6 @@ Partial Public Class Main_Frm
     Public Language(0) As String
 
     '*---------------------------*
-    '*   FICHIER_INI             *
-    '*---------------------------*
-    Dim myFile As System.IO.File
-
-    '*---------------------------*
     '*   Alarmes                 *
     '*---------------------------*
     Dim OngletAlarmes(4) As String
