@@ -51,7 +51,7 @@ Partial Public Class Main_Frm
                 For i = 0 To Index - 1
                     ' Several cultures share one two-letter code, such as fr-FR and fr-CA, so
                     ' without this check the same file would be listed once for each culture.
-                    If s Like Language(i) Then GoTo N_i_suis_pas_ici
+                    If s Like Language(i) Then GoTo Deja_Liste
                 Next
                 ' The array grows by one before Index moves on. For example, with Index = 2 the
                 ' ReDim gives three slots, and the new code goes into Language(2).
@@ -59,7 +59,7 @@ Partial Public Class Main_Frm
                 Index = Index + 1
                 Language(Index - 1) = s
             End If
-N_i_suis_pas_ici:
+Deja_Liste:
         Next
         ' Only four menu items exist, so J, the last index shown, is capped at 3. With 6 files J
         ' is 3; with 2 files J is 1.

@@ -52,10 +52,9 @@ Partial Public Class Main_Frm
 
                             ' The type of the first entry in NG.Capteur decides whether the
                             ' profile can be edited. Only Struc_Fonction entries build the tabs
-                            ' and show Save and Write. If Capteur is not an object array or is
-                            ' empty, the cast or index throws, and the Catch below hides the tab
-                            ' without changing the menus.
-                            If CType(NG.Capteur, Object())(0).GetType Is GetType(System.KIMO.Classe_200_300.Struc_Fonction) Then
+                            ' and show Save and Write. If Capteur is empty, the index throws,
+                            ' and the Catch below hides the tab without changing the menus.
+                            If NG.Capteur(0).GetType Is GetType(System.KIMO.Classe_200_300.Struc_Fonction) Then
 
                                 Try
 
