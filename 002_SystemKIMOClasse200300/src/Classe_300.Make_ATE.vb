@@ -118,16 +118,16 @@ Partial Public Class Classe_300
         ' The second button of the pair is passed as the extra argument to Struc_Fonction.
         ' Obj_Items(104, 0) names Obj's text and Obj_Items(104, 1) names this button's text,
         ' in that order.
-        Dim RadioButton1 As Object = New System.Windows.Forms.RadioButton()
+        Dim Obj2 As Object = New System.Windows.Forms.RadioButton()
         Obj.text = ReadResx("Txt_DLL_ATT_Modbus")
-        RadioButton1.text = ReadResx("Txt_DLL_ATT_Classic")
+        Obj2.text = ReadResx("Txt_DLL_ATT_Classic")
         Obj.font = New System.Drawing.Font("Arial", 8) ' VB6 TO VB NET
-        RadioButton1.font = New System.Drawing.Font("Arial", 8) ' VB6 TO VB NET
+        Obj2.font = New System.Drawing.Font("Arial", 8) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         If p_Modbus Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104_ATT"), 104, 416, typ_Mode.Read_Write, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104_ATT"), 104, 416, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104_ATT"), 104, 416, typ_Mode.None, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104_ATT"), 104, 416, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(104) = Capteur.Length - 1
         Traduc(104) = "Txt_Fct_104_ATT"
@@ -176,22 +176,22 @@ Partial Public Class Classe_300
         'Txt_DLL_Select_Channel1
         Obj = New System.Windows.Forms.RadioButton()
         ' A new pair is created for each channel, so no two entries share a control.
-        RadioButton1 = New System.Windows.Forms.RadioButton()
+        Obj2 = New System.Windows.Forms.RadioButton()
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        RadioButton1.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
-        RadioButton1.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
+        Obj2.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         ' Switching a channel on or off, its decimal places and its input limits are all
         ' editable only when Afficheur is true. Otherwise they are None.
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel1"), 300, 1200, typ_Mode.Read_Write, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel1"), 300, 1200, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel1"), 300, 1200, typ_Mode.None, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel1"), 300, 1200, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(300) = Capteur.Length - 1
         Traduc(300) = "Txt_DLL_Select_Channel1"
-        ' Index 0 is the On button (Obj) and index 1 is the Off button (RadioButton1). This
+        ' Index 0 is the On button (Obj) and index 1 is the Off button (Obj2). This
         ' matches the order of the texts set above.
         Obj_Items(300, 0) = "Txt_DLL_PositionOn"
         Obj_Items(300, 1) = "Txt_DLL_PositionOff"
@@ -249,16 +249,16 @@ Partial Public Class Classe_300
 
         'Txt_DLL_Select_Channel2
         Obj = New System.Windows.Forms.RadioButton()
-        RadioButton1 = New System.Windows.Forms.RadioButton()
+        Obj2 = New System.Windows.Forms.RadioButton()
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        RadioButton1.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
-        RadioButton1.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
+        Obj2.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel2"), 304, 1216, typ_Mode.Read_Write, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel2"), 304, 1216, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel2"), 304, 1216, typ_Mode.None, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel2"), 304, 1216, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(304) = Capteur.Length - 1
         Traduc(304) = "Txt_DLL_Select_Channel2"
@@ -314,16 +314,16 @@ Partial Public Class Classe_300
 
         'Txt_DLL_Select_Channel3
         Obj = New System.Windows.Forms.RadioButton()
-        RadioButton1 = New System.Windows.Forms.RadioButton()
+        Obj2 = New System.Windows.Forms.RadioButton()
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        RadioButton1.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
-        RadioButton1.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
+        Obj2.font = New System.Drawing.Font("Arial", 10) ' VB6 TO VB NET
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel3"), 308, 1232, typ_Mode.Read_Write, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel3"), 308, 1232, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel3"), 308, 1232, typ_Mode.None, Obj, Me, RadioButton1)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Select_Channel3"), 308, 1232, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(308) = Capteur.Length - 1
         Traduc(308) = "Txt_DLL_Select_Channel3"

@@ -204,16 +204,16 @@ Partial Public Class Classe_300
         ' Génération des objects de la configuration du KIMO ATT
         ' ------------------------------------------------------
         Obj = New System.Windows.Forms.RadioButton
-        ' Choix2 is the second button of the pair and is passed to Struc_Fonction after Me.
+        ' Obj2 is the second button of the pair and is passed to Struc_Fonction after Me.
         ' Like Obj, it is declared As Object, so its members are bound at run time.
-        Dim Choix2 As Object = New System.Windows.Forms.RadioButton
+        Dim Obj2 As Object = New System.Windows.Forms.RadioButton
         With Obj
             ' Modbus
             .text = ReadResx("Txt_DLL_ATT_Modbus")
-            ' Choix2 is named explicitly because the With block only covers Obj.
-            Choix2.text = ReadResx("Txt_DLL_ATT_Classic")
+            ' Obj2 is named explicitly because the With block only covers Obj.
+            Obj2.text = ReadResx("Txt_DLL_ATT_Classic")
             .font = New Font("Arial", 8)
-            Choix2.font = New Font("Arial", 8)
+            Obj2.font = New Font("Arial", 8)
         End With
         ReDim Preserve Capteur(Capteur.Length)
         If p_Modbus Then
@@ -224,7 +224,7 @@ Partial Public Class Classe_300
                                  typ_Mode.Read_Write, _
                                  Obj, _
                                  Me, _
-                                 Choix2, _
+                                 Obj2, _
                                  0, _
                                  0, "")                  ' Classique
         Else
@@ -234,13 +234,13 @@ Partial Public Class Classe_300
                                  typ_Mode.None, _
                                  Obj, _
                                  Me, _
-                                 Choix2, _
+                                 Obj2, _
                                  0, _
                                  0, "")                  ' Classique
         End If
         Pointeurs(104) = Capteur.Length - 1
         Traduc(104) = "Txt_Fct_104_ATT"
-        ' Index 0 is the key for Obj, the Modbus button, and index 1 is the key for Choix2,
+        ' Index 0 is the key for Obj, the Modbus button, and index 1 is the key for Obj2,
         ' the Classic button. This matches the order in which both buttons are passed to
         ' Struc_Fonction.
         Obj_Items(104, 0) = "Txt_DLL_ATT_Modbus"
@@ -356,13 +356,13 @@ Partial Public Class Classe_300
         Obj = New System.Windows.Forms.RadioButton
         ' New buttons are created for each input, so each entry holds its own On/Off pair
         ' instead of sharing the previous one.
-        Choix2 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
 
         With Obj
             .text = ReadResx("Txt_DLL_PositionOn")
-            Choix2.text = ReadResx("Txt_DLL_PositionOff")
+            Obj2.text = ReadResx("Txt_DLL_PositionOff")
             .font = New Font("Arial", 10)
-            Choix2.font = New Font("Arial", 10)
+            Obj2.font = New Font("Arial", 10)
         End With
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
@@ -373,7 +373,7 @@ Partial Public Class Classe_300
                                  typ_Mode.Read_Write, _
                                  Obj, _
                                  Me, _
-                                 Choix2, _
+                                 Obj2, _
                                  0, _
                                  0, "")
         Else
@@ -384,13 +384,13 @@ Partial Public Class Classe_300
                                  typ_Mode.None, _
                                  Obj, _
                                  Me, _
-                                 Choix2, _
+                                 Obj2, _
                                  0, _
                                  0, "")
         End If
         Pointeurs(300) = Capteur.Length - 1
         Traduc(300) = "Txt_DLL_Select_Channel1"
-        ' Index 0 is the key for Obj, the On button, and index 1 is the key for Choix2, the
+        ' Index 0 is the key for Obj, the On button, and index 1 is the key for Obj2, the
         ' Off button. Inputs 2 and 3 use the same order.
         Obj_Items(300, 0) = "Txt_DLL_PositionOn"
         Obj_Items(300, 1) = "Txt_DLL_PositionOff"
@@ -513,13 +513,13 @@ Partial Public Class Classe_300
         ' Armement de l'entrée 2 par le capteur de température
         '-----------------------------------------------------
         Obj = New System.Windows.Forms.RadioButton
-        Choix2 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
 
         With Obj
             .text = ReadResx("Txt_DLL_PositionOn")
-            Choix2.text = ReadResx("Txt_DLL_PositionOff")
+            Obj2.text = ReadResx("Txt_DLL_PositionOff")
             .font = New Font("Arial", 10)
-            Choix2.font = New Font("Arial", 10)
+            Obj2.font = New Font("Arial", 10)
         End With
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
@@ -530,7 +530,7 @@ Partial Public Class Classe_300
                                  typ_Mode.Read_Write, _
                                  Obj, _
                                  Me, _
-                                 Choix2, _
+                                 Obj2, _
                                  0, _
                                  0, "")
         Else
@@ -541,7 +541,7 @@ Partial Public Class Classe_300
                                  typ_Mode.None, _
                                  Obj, _
                                  Me, _
-                                 Choix2, _
+                                 Obj2, _
                                  0, _
                                  0, "")
         End If
@@ -660,13 +660,13 @@ Partial Public Class Classe_300
         ' Armement de l'entrée 3 par le capteur de température
         '-----------------------------------------------------
         Obj = New System.Windows.Forms.RadioButton
-        Choix2 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
 
         With Obj
             .text = ReadResx("Txt_DLL_PositionOn")
-            Choix2.text = ReadResx("Txt_DLL_PositionOff")
+            Obj2.text = ReadResx("Txt_DLL_PositionOff")
             .font = New Font("Arial", 10)
-            Choix2.font = New Font("Arial", 10)
+            Obj2.font = New Font("Arial", 10)
         End With
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
@@ -677,7 +677,7 @@ Partial Public Class Classe_300
                                  typ_Mode.Read_Write, _
                                  Obj, _
                                  Me, _
-                                 Choix2, _
+                                 Obj2, _
                                  0, _
                                  0, "")
         Else
@@ -688,7 +688,7 @@ Partial Public Class Classe_300
                                  typ_Mode.None, _
                                  Obj, _
                                  Me, _
-                                 Choix2, _
+                                 Obj2, _
                                  0, _
                                  0, "")
         End If

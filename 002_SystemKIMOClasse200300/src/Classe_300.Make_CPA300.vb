@@ -9,7 +9,7 @@ Partial Public Class Classe_300
     ''' holding the label, the function number, the register address, the access mode and the input
     ''' control(s). Pointeurs(function) records the entry's position in Capteur. Traduc(function)
     ''' keeps the resource key of the label, and Obj_Items(function, i) keeps the resource key of
-    ''' the i-th choice. Obj and ObjA are only scratch variables that receive a new control for each
+    ''' the i-th choice. Obj and Obj2 are only scratch variables that receive a new control for each
     ''' entry.
     ''' </summary>
     Private Sub Make_CPA300(ByVal Obj As Object)
@@ -68,29 +68,29 @@ Partial Public Class Classe_300
         ' *********************************************************************************************************
         ' Fonction 101 : Activation de la sortie SPI
         ' *********************************************************************************************************
-        Dim ObjA As Object
+        Dim Obj2 As Object
 
         Obj = New RadioButton
         ' A new pair of radio buttons is created for every two-choice entry. Reusing the previous
         ' objects would give the same controls to two entries.
-        ObjA = New RadioButton
+        Obj2 = New RadioButton
 
         Obj.font = New Font("Arial", 8)
-        ObjA.font = New Font("Arial", 8)
+        Obj2.font = New Font("Arial", 8)
 
         ReDim Preserve Capteur(Capteur.Length)
         ' Both branches build the same entry at 404. Only the texts of the two radio buttons and
         ' their Obj_Items keys depend on Gamme = 0.
         If Gamme = Struct_Gamme.Classe_200 Then
             Obj.text = ReadResx("Txt_DLL_RS232_1")
-            ObjA.text = ReadResx("Txt_DLL_RS232_2")
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, ObjA)
+            Obj2.text = ReadResx("Txt_DLL_RS232_2")
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, Obj2)
             Obj_Items(101, 0) = "Txt_DLL_RS232_1"
             Obj_Items(101, 1) = "Txt_DLL_RS232_2"
         Else
             Obj.text = ReadResx("Txt_DLL_RS232_3")
-            ObjA.text = ReadResx("Txt_DLL_RS232_4")
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, ObjA)
+            Obj2.text = ReadResx("Txt_DLL_RS232_4")
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, Obj2)
             Obj_Items(101, 0) = "Txt_DLL_RS232_3"
             Obj_Items(101, 1) = "Txt_DLL_RS232_4"
         End If
@@ -261,18 +261,18 @@ Partial Public Class Classe_300
         ' *********************************************************************************************************
 
         Obj = New RadioButton
-        ObjA = New RadioButton
+        Obj2 = New RadioButton
 
         Obj.font = New Font("Arial", 10)
-        ObjA.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
 
         ReDim Preserve Capteur(Capteur.Length)
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        ObjA.text = ReadResx("Txt_DLL_PositionOff")
-        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_Purge"), 306, 1224, typ_Mode.Read_Write, Obj, Me, ObjA)
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
+        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_Purge"), 306, 1224, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(306) = Capteur.Length - 1
         Traduc(306) = "Txt_Fct_Purge"
-        ' Index 0 is the text of the first radio button (Obj) and index 1 the second (ObjA), as
+        ' Index 0 is the text of the first radio button (Obj) and index 1 the second (Obj2), as
         ' passed to Struc_Fonction.
         Obj_Items(306, 0) = "Txt_DLL_PositionOn"
         Obj_Items(306, 1) = "Txt_DLL_PositionOff"
@@ -325,16 +325,16 @@ Partial Public Class Classe_300
         ' Fonction 400 : Bip d'alarme.
         ' *********************************************************************************************************
         Obj = New RadioButton
-        ObjA = New RadioButton
+        Obj2 = New RadioButton
 
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        ObjA.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
 
         Obj.font = New Font("Arial", 10)
-        ObjA.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
 
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Beep_Alarme"), 400, 1600, typ_Mode.Read_Write, Obj, Me, ObjA)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Beep_Alarme"), 400, 1600, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(400) = Capteur.Length - 1
         Traduc(400) = "Txt_DLL_Beep_Alarme"
         Obj_Items(400, 0) = "Txt_DLL_PositionOn"
@@ -344,16 +344,16 @@ Partial Public Class Classe_300
         ' Fonction 401 : Mode de sécurité relais.
         ' *********************************************************************************************************
         Obj = New RadioButton
-        ObjA = New RadioButton
+        Obj2 = New RadioButton
 
         Obj.text = ReadResx("Txt_DLL_Securite-")
-        ObjA.text = ReadResx("Txt_DLL_Securite+")
+        Obj2.text = ReadResx("Txt_DLL_Securite+")
 
         Obj.font = New Font("Arial", 10)
-        ObjA.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
 
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Securite"), 401, 1604, typ_Mode.Read_Write, Obj, Me, ObjA)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Securite"), 401, 1604, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(401) = Capteur.Length - 1
         Traduc(401) = "Txt_DLL_Securite"
         Obj_Items(401, 0) = "Txt_DLL_Securite-"
@@ -734,24 +734,24 @@ Partial Public Class Classe_300
         Obj.minimum = -200
         Obj.decimalplaces = 0
 
-        ObjA = New NumericUpDown
-        ObjA.font = New Font("Arial", 10)
+        Obj2 = New NumericUpDown
+        Obj2.font = New Font("Arial", 10)
         ' The second control shows the same range converted with °F = °C × 1.8 + 32. For example,
         ' 1300 °C gives 2372 °F and -200 °C gives -328 °F. Change the °C limits above and these
         ' follow automatically.
-        ObjA.maximum = Obj.maximum * 1.8 + 32
-        ObjA.minimum = Obj.minimum * 1.8 + 32
-        ObjA.decimalplaces = 0
-        ObjA.tag = "°C"
+        Obj2.maximum = Obj.maximum * 1.8 + 32
+        Obj2.minimum = Obj.minimum * 1.8 + 32
+        Obj2.decimalplaces = 0
+        Obj2.tag = "°C"
 
         ReDim Preserve Capteur(Capteur.Length)
         ' Compensation temperature, pressure source (603), CV coefficient (604), flow coefficient
         ' (613) and pressure unit (614) are editable only in the pressure domain with SQR.
         ' Otherwise they are None.
         If p_Type_Domaine = typ_Domaine.Pression And SQR Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Temp_Compensation"), 600, 2400, typ_Mode.Read_Write, Obj, Me, ObjA)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Temp_Compensation"), 600, 2400, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Temp_Compensation"), 600, 2400, typ_Mode.None, Obj, Me, ObjA)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Temp_Compensation"), 600, 2400, typ_Mode.None, Obj, Me, Obj2)
         End If
 
         Pointeurs(600) = Capteur.Length - 1
@@ -858,20 +858,20 @@ Partial Public Class Classe_300
         Obj.minimum = 0
         Obj.decimalplaces = 0
 
-        ObjA = New NumericUpDown
-        ObjA.font = New Font("Arial", 10)
+        Obj2 = New NumericUpDown
+        Obj2.font = New Font("Arial", 10)
         ' Millimetre version of the same length. Keep its 3000 consistent with the inch limit of
         ' the first control.
-        ObjA.maximum = 3000
-        ObjA.minimum = 0
-        ObjA.decimalplaces = 0
-        ObjA.tag = "mm"
+        Obj2.maximum = 3000
+        Obj2.minimum = 0
+        Obj2.decimalplaces = 0
+        Obj2.tag = "mm"
 
         ReDim Preserve Capteur(Capteur.Length)
         If p_Type_Domaine = typ_Domaine.Vitesse Or (p_Type_Domaine = typ_Domaine.Pression And SQR) Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Long"), 610, 2440, typ_Mode.Read_Write, Obj, Me, ObjA)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Long"), 610, 2440, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Long"), 610, 2440, typ_Mode.None, Obj, Me, ObjA)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Long"), 610, 2440, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(610) = Capteur.Length - 1
         Traduc(610) = "Txt_DLL_Debit_Long"
@@ -885,18 +885,18 @@ Partial Public Class Classe_300
         Obj.minimum = 0
         Obj.decimalplaces = 0
 
-        ObjA = New NumericUpDown
-        ObjA.font = New Font("Arial", 10)
-        ObjA.maximum = 3000
-        ObjA.minimum = 0
-        ObjA.decimalplaces = 0
-        ObjA.tag = "mm"
+        Obj2 = New NumericUpDown
+        Obj2.font = New Font("Arial", 10)
+        Obj2.maximum = 3000
+        Obj2.minimum = 0
+        Obj2.decimalplaces = 0
+        Obj2.tag = "mm"
 
         ReDim Preserve Capteur(Capteur.Length)
         If p_Type_Domaine = typ_Domaine.Vitesse Or (p_Type_Domaine = typ_Domaine.Pression And SQR) Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Larg"), 611, 2444, typ_Mode.Read_Write, Obj, Me, ObjA)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Larg"), 611, 2444, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Larg"), 611, 2444, typ_Mode.None, Obj, Me, ObjA)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Larg"), 611, 2444, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(611) = Capteur.Length - 1
         Traduc(611) = "Txt_DLL_Debit_Larg"
@@ -910,18 +910,18 @@ Partial Public Class Classe_300
         Obj.minimum = 0
         Obj.decimalplaces = 0
 
-        ObjA = New NumericUpDown
-        ObjA.font = New Font("Arial", 10)
-        ObjA.maximum = 3000
-        ObjA.minimum = 0
-        ObjA.decimalplaces = 0
-        ObjA.tag = "mm"
+        Obj2 = New NumericUpDown
+        Obj2.font = New Font("Arial", 10)
+        Obj2.maximum = 3000
+        Obj2.minimum = 0
+        Obj2.decimalplaces = 0
+        Obj2.tag = "mm"
 
         ReDim Preserve Capteur(Capteur.Length)
         If p_Type_Domaine = typ_Domaine.Vitesse Or (p_Type_Domaine = typ_Domaine.Pression And SQR) Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Dia"), 612, 2448, typ_Mode.Read_Write, Obj, Me, ObjA)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Dia"), 612, 2448, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Dia"), 612, 2448, typ_Mode.None, Obj, Me, ObjA)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Dia"), 612, 2448, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(612) = Capteur.Length - 1
         Traduc(612) = "Txt_DLL_Debit_Dia"

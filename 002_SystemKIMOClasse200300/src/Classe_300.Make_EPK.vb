@@ -52,20 +52,20 @@ Partial Public Class Classe_300
         Pointeurs(100) = UBound(Capteur)
         Traduc(100) = "Txt_Fct_100"
 
-        ' Two-choice settings use a pair of radio buttons, Obj for the first choice and Obj0 for
+        ' Two-choice settings use a pair of radio buttons, Obj for the first choice and Obj2 for
         ' the second. The Obj_Items keys follow the same order: index 0 for Obj and index 1 for
-        ' Obj0.
+        ' Obj2.
         Obj = New System.Windows.Forms.RadioButton
-        Dim Obj0 As Object = New System.Windows.Forms.RadioButton
+        Dim Obj2 As Object = New System.Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        Obj0.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New Font("Arial", 10)
-        Obj0.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         If Afficheur Then
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_101"), 101, 404, typ_Mode.Read_Write, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_101"), 101, 404, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_101"), 101, 404, typ_Mode.None, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_101"), 101, 404, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(101) = UBound(Capteur)
         Traduc(101) = "Txt_Fct_101"
@@ -87,22 +87,22 @@ Partial Public Class Classe_300
         Traduc(102) = "Txt_Fct_102"
 
         Obj = New System.Windows.Forms.RadioButton
-        Obj0 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
         Obj.font = New Font("Arial", 8)
-        Obj0.font = New Font("Arial", 8)
+        Obj2.font = New Font("Arial", 8)
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         ' Both branches create a writable entry. Gamme only chooses which pair of labels is shown,
         ' along with the matching keys in Obj_Items.
         If Gamme = Struct_Gamme.Classe_200 Then
             Obj.text = ReadResx("Txt_DLL_RS232_1")
-            Obj0.text = ReadResx("Txt_DLL_RS232_2")
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 103, 412, typ_Mode.Read_Write, Obj, Me, Obj0)
+            Obj2.text = ReadResx("Txt_DLL_RS232_2")
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 103, 412, typ_Mode.Read_Write, Obj, Me, Obj2)
             Obj_Items(103, 0) = "Txt_DLL_RS232_1"
             Obj_Items(103, 1) = "Txt_DLL_RS232_2"
         Else
             Obj.text = ReadResx("Txt_DLL_RS232_3")
-            Obj0.text = ReadResx("Txt_DLL_RS232_4")
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 103, 412, typ_Mode.Read_Write, Obj, Me, Obj0)
+            Obj2.text = ReadResx("Txt_DLL_RS232_4")
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 103, 412, typ_Mode.Read_Write, Obj, Me, Obj2)
             Obj_Items(103, 0) = "Txt_DLL_RS232_3"
             Obj_Items(103, 1) = "Txt_DLL_RS232_4"
         End If
@@ -110,16 +110,16 @@ Partial Public Class Classe_300
         Traduc(103) = "Txt_Fct_103"
 
         Obj = New System.Windows.Forms.RadioButton
-        Obj0 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        Obj0.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New Font("Arial", 10)
-        Obj0.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         If Afficheur Then
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_104"), 104, 416, typ_Mode.Read_Write, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_104"), 104, 416, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_104"), 104, 416, typ_Mode.None, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_104"), 104, 416, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(104) = UBound(Capteur)
         Traduc(104) = "Txt_Fct_104"
@@ -237,13 +237,13 @@ Partial Public Class Classe_300
         ' they held before.
         If Type_Domaine = typ_Domaine.Pression Then
             Obj = New System.Windows.Forms.RadioButton
-            Obj0 = New System.Windows.Forms.RadioButton
+            Obj2 = New System.Windows.Forms.RadioButton
             Obj.font = New Font("Arial", 10)
-            Obj0.font = New Font("Arial", 10)
+            Obj2.font = New Font("Arial", 10)
             ReDim Preserve Capteur(UBound(Capteur) + 1)
             Obj.text = ReadResx("Txt_DLL_PositionOn")
-            Obj0.text = ReadResx("Txt_DLL_PositionOff")
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_Purge"), 306, 1224, typ_Mode.Read_Write, Obj, Me, Obj0)
+            Obj2.text = ReadResx("Txt_DLL_PositionOff")
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_Purge"), 306, 1224, typ_Mode.Read_Write, Obj, Me, Obj2)
             Pointeurs(306) = UBound(Capteur)
             Traduc(306) = "Txt_Fct_Purge"
             Obj_Items(306, 0) = "Txt_DLL_PositionOn"
@@ -286,28 +286,28 @@ Partial Public Class Classe_300
         End If
 
         Obj = New System.Windows.Forms.RadioButton
-        Obj0 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        Obj0.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New Font("Arial", 10)
-        Obj0.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         ' The beep (400) and safety direction (401) settings are writable whether or not a display
         ' is fitted.
-        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Beep_Alarme"), 400, 1600, typ_Mode.Read_Write, Obj, Me, Obj0)
+        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Beep_Alarme"), 400, 1600, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(400) = UBound(Capteur)
         Traduc(400) = "Txt_DLL_Beep_Alarme"
         Obj_Items(400, 0) = "Txt_DLL_PositionOn"
         Obj_Items(400, 1) = "Txt_DLL_PositionOff"
 
         Obj = New System.Windows.Forms.RadioButton
-        Obj0 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_Securite-")
-        Obj0.text = ReadResx("Txt_DLL_Securite+")
+        Obj2.text = ReadResx("Txt_DLL_Securite+")
         Obj.font = New Font("Arial", 10)
-        Obj0.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(UBound(Capteur) + 1)
-        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Securite"), 401, 1604, typ_Mode.Read_Write, Obj, Me, Obj0)
+        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Securite"), 401, 1604, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(401) = UBound(Capteur)
         Traduc(401) = "Txt_DLL_Securite"
         Obj_Items(401, 0) = "Txt_DLL_Securite-"
@@ -617,21 +617,21 @@ Partial Public Class Classe_300
         Obj.minimum = -200
         Obj.decimalplaces = 0
 
-        Obj0 = New System.Windows.Forms.NumericUpDown
-        Obj0.font = New Font("Arial", 10)
-        ' Obj0 holds the same span in Fahrenheit and is derived from Obj, so Obj's limits must be
+        Obj2 = New System.Windows.Forms.NumericUpDown
+        Obj2.font = New Font("Arial", 10)
+        ' Obj2 holds the same span in Fahrenheit and is derived from Obj, so Obj's limits must be
         ' set first. For example, 1300 °C gives 1300 * 1.8 + 32 = 2372, and -200 °C gives -328.
-        Obj0.maximum = Obj.maximum * 1.8 + 32
-        Obj0.minimum = Obj.minimum * 1.8 + 32
-        Obj0.decimalplaces = 0
-        Obj0.tag = "°C"
+        Obj2.maximum = Obj.maximum * 1.8 + 32
+        Obj2.minimum = Obj.minimum * 1.8 + 32
+        Obj2.decimalplaces = 0
+        Obj2.tag = "°C"
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         ' The flow-calculation entries 600 to 614 are writable only when SQR is set. Otherwise
         ' they are still created, with mode None.
         If SQR Then
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Temp_Compensation"), 600, 2400, typ_Mode.Read_Write, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Temp_Compensation"), 600, 2400, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Temp_Compensation"), 600, 2400, typ_Mode.None, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Temp_Compensation"), 600, 2400, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(600) = UBound(Capteur)
         Traduc(600) = "Txt_DLL_Temp_Compensation"
@@ -723,23 +723,23 @@ Partial Public Class Classe_300
 
         Obj = New System.Windows.Forms.NumericUpDown
         Obj.font = New Font("Arial", 10)
-        ' 118.11023622047244 is 3000 / 25.4. It is the same 0 to 3000 mm span as Obj0, expressed
+        ' 118.11023622047244 is 3000 / 25.4. It is the same 0 to 3000 mm span as Obj2, expressed
         ' in inches. With no decimals the control displays it as 118.
         Obj.maximum = 118.11023622047244
         Obj.minimum = 0
         Obj.decimalplaces = 0
 
-        Obj0 = New System.Windows.Forms.NumericUpDown
-        Obj0.font = New Font("Arial", 10)
-        Obj0.maximum = 3000
-        Obj0.minimum = 0
-        Obj0.decimalplaces = 0
-        Obj0.tag = "mm"
+        Obj2 = New System.Windows.Forms.NumericUpDown
+        Obj2.font = New Font("Arial", 10)
+        Obj2.maximum = 3000
+        Obj2.minimum = 0
+        Obj2.decimalplaces = 0
+        Obj2.tag = "mm"
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         If SQR Then
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Long"), 610, 2440, typ_Mode.Read_Write, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Long"), 610, 2440, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Long"), 610, 2440, typ_Mode.None, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Long"), 610, 2440, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(610) = UBound(Capteur)
         Traduc(610) = "Txt_DLL_Debit_Long"
@@ -750,17 +750,17 @@ Partial Public Class Classe_300
         Obj.minimum = 0
         Obj.decimalplaces = 0
 
-        Obj0 = New System.Windows.Forms.NumericUpDown
-        Obj0.font = New Font("Arial", 10)
-        Obj0.maximum = 3000
-        Obj0.minimum = 0
-        Obj0.decimalplaces = 0
-        Obj0.tag = "mm"
+        Obj2 = New System.Windows.Forms.NumericUpDown
+        Obj2.font = New Font("Arial", 10)
+        Obj2.maximum = 3000
+        Obj2.minimum = 0
+        Obj2.decimalplaces = 0
+        Obj2.tag = "mm"
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         If SQR Then
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Larg"), 611, 2444, typ_Mode.Read_Write, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Larg"), 611, 2444, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Larg"), 611, 2444, typ_Mode.None, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Larg"), 611, 2444, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(611) = UBound(Capteur)
         Traduc(611) = "Txt_DLL_Debit_Larg"
@@ -771,17 +771,17 @@ Partial Public Class Classe_300
         Obj.minimum = 0
         Obj.decimalplaces = 0
 
-        Obj0 = New System.Windows.Forms.NumericUpDown
-        Obj0.font = New Font("Arial", 10)
-        Obj0.maximum = 3000
-        Obj0.minimum = 0
-        Obj0.decimalplaces = 0
-        Obj0.tag = "mm"
+        Obj2 = New System.Windows.Forms.NumericUpDown
+        Obj2.font = New Font("Arial", 10)
+        Obj2.maximum = 3000
+        Obj2.minimum = 0
+        Obj2.decimalplaces = 0
+        Obj2.tag = "mm"
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         If SQR Then
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Dia"), 612, 2448, typ_Mode.Read_Write, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Dia"), 612, 2448, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Dia"), 612, 2448, typ_Mode.None, Obj, Me, Obj0)
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Debit_Dia"), 612, 2448, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(612) = UBound(Capteur)
         Traduc(612) = "Txt_DLL_Debit_Dia"

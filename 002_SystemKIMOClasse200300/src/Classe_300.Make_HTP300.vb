@@ -54,23 +54,23 @@ Partial Public Class Classe_300
         'Trame 101 : Demande Ecriture Etat de l'Etalonnage
         '----------
         Obj = New System.Windows.Forms.RadioButton
-        ' Obj_Btn2 is given a new control before each later pair, so no two entries share a
+        ' Obj2 is given a new control before each later pair, so no two entries share a
         ' button.
-        Dim Obj_Btn2 As Object
-        Obj_Btn2 = New System.Windows.Forms.RadioButton
+        Dim Obj2 As Object
+        Obj2 = New System.Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        Obj_Btn2.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New Font("Arial", 10)
-        Obj_Btn2.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_101"), 101, 404, typ_Mode.Read_Write, Obj, Me, Obj_Btn2)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_101"), 101, 404, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_101"), 101, 404, typ_Mode.None, Obj, Me, Obj_Btn2)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_101"), 101, 404, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(101) = Capteur.Length - 1
         Traduc(101) = "Txt_Fct_101"
-        ' Index 0 is the key of the first radio button, Obj, and index 1 that of Obj_Btn2. Keep
+        ' Index 0 is the key of the first radio button, Obj, and index 1 that of Obj2. Keep
         ' them in the order the texts were set.
         Obj_Items(101, 0) = "Txt_DLL_PositionOn"
         Obj_Items(101, 1) = "Txt_DLL_PositionOff"
@@ -94,15 +94,15 @@ Partial Public Class Classe_300
         'Trame 103 : Ecriture de l'Etat Liaison RS232
         '----------
         Obj = New System.Windows.Forms.RadioButton
-        Obj_Btn2 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
         Obj.font = New Font("Arial", 8)
-        Obj_Btn2.font = New Font("Arial", 8)
+        Obj2.font = New Font("Arial", 8)
         ReDim Preserve Capteur(Capteur.Length)
         Obj.text = ReadResx("Txt_DLL_RS232_3")
-        Obj_Btn2.text = ReadResx("Txt_DLL_RS232_4")
+        Obj2.text = ReadResx("Txt_DLL_RS232_4")
         ' Unlike the frames around it, the serial link setting is read/write whatever the value of
         ' Afficheur.
-        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 103, 412, typ_Mode.Read_Write, Obj, Me, Obj_Btn2)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 103, 412, typ_Mode.Read_Write, Obj, Me, Obj2)
         Obj_Items(103, 0) = "Txt_DLL_RS232_3"
         Obj_Items(103, 1) = "Txt_DLL_RS232_4"
         Pointeurs(103) = Capteur.Length - 1
@@ -111,16 +111,16 @@ Partial Public Class Classe_300
         'Trame 104 : Etat d'envoi Automatique des Données RS232
         '----------
         Obj = New System.Windows.Forms.RadioButton
-        Obj_Btn2 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        Obj_Btn2.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New Font("Arial", 10)
-        Obj_Btn2.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(Capteur.Length)
         If Afficheur Then
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104"), 104, 416, typ_Mode.Read_Write, Obj, Me, Obj_Btn2)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104"), 104, 416, typ_Mode.Read_Write, Obj, Me, Obj2)
         Else
-            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104"), 104, 416, typ_Mode.None, Obj, Me, Obj_Btn2)
+            Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_104"), 104, 416, typ_Mode.None, Obj, Me, Obj2)
         End If
         Pointeurs(104) = Capteur.Length - 1
         Traduc(104) = "Txt_Fct_104"
@@ -241,13 +241,13 @@ Partial Public Class Classe_300
         'Trame 400 : Lecture Ecriture ON/OFF Signal Sonore
         '-----------
         Obj = New System.Windows.Forms.RadioButton
-        Obj_Btn2 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        Obj_Btn2.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New Font("Arial", 10)
-        Obj_Btn2.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Beep_Alarme"), 400, 1600, typ_Mode.Read_Write, Obj, Me, Obj_Btn2)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Beep_Alarme"), 400, 1600, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(400) = Capteur.Length - 1
         Traduc(400) = "Txt_DLL_Beep_Alarme"
         Obj_Items(400, 0) = "Txt_DLL_PositionOn"
@@ -256,13 +256,13 @@ Partial Public Class Classe_300
         'Trame 401 : Lecture Ecriture ON/OFF Alarme Seuil Bas 1
         '-----------
         Obj = New System.Windows.Forms.RadioButton
-        Obj_Btn2 = New System.Windows.Forms.RadioButton
+        Obj2 = New System.Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_Securite-")
-        Obj_Btn2.text = ReadResx("Txt_DLL_Securite+")
+        Obj2.text = ReadResx("Txt_DLL_Securite+")
         Obj.font = New Font("Arial", 10)
-        Obj_Btn2.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Securite"), 401, 1604, typ_Mode.Read_Write, Obj, Me, Obj_Btn2)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_DLL_Securite"), 401, 1604, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(401) = Capteur.Length - 1
         Traduc(401) = "Txt_DLL_Securite"
         Obj_Items(401, 0) = "Txt_DLL_Securite-"
@@ -635,17 +635,17 @@ Partial Public Class Classe_300
         Obj.minimum = -50
         Obj.decimalplaces = 1
         Obj.tag = "1"
-        Obj_Btn2 = New System.Windows.Forms.NumericUpDown
-        Obj_Btn2.font = New Font("Arial", 10)
+        Obj2 = New System.Windows.Forms.NumericUpDown
+        Obj2.font = New Font("Arial", 10)
         ' The °F limits are derived from the °C limits set just above, so Obj must get its range
         ' first. Only the factor 1.8 is applied, with no 32 added, so ±50 becomes ±90. That is the
         ' conversion for a difference of temperature, not for an absolute one.
-        Obj_Btn2.maximum = Obj.maximum * 1.8
-        Obj_Btn2.minimum = Obj.minimum * 1.8
-        Obj_Btn2.decimalplaces = 1
-        Obj_Btn2.tag = "°F"
+        Obj2.maximum = Obj.maximum * 1.8
+        Obj2.minimum = Obj.minimum * 1.8
+        Obj2.decimalplaces = 1
+        Obj2.tag = "°F"
         ReDim Preserve Capteur(Capteur.Length)
-        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_503_HTP"), 503, 2012, typ_Mode.Read_Write, Obj, Me, Obj_Btn2)
+        Capteur(Capteur.Length - 1) = New Struc_Fonction(ReadResx("Txt_Fct_503_HTP"), 503, 2012, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(503) = Capteur.Length - 1
         Traduc(503) = "Txt_Fct_503_HTP"
 

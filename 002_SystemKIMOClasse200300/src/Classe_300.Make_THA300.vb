@@ -18,7 +18,7 @@ Partial Public Class Classe_300
     ''' number (3 → 12, 100 → 400, 421 → 1684).
     ''' </summary>
     Private Sub Make_THA300(ByVal Obj As Object)
-        Dim a As Object
+        Dim Obj2 As Object
         ' Any list from an earlier call is dropped here. Pointeurs, Traduc and Obj_Items are
         ' not cleared, so slots this call does not write keep their earlier contents.
         Capteur = Nothing
@@ -56,14 +56,14 @@ Partial Public Class Classe_300
 
         'RS232
         Obj = New Windows.Forms.RadioButton
-        a = New Windows.Forms.RadioButton
+        Obj2 = New Windows.Forms.RadioButton
         Obj.font = New Font("Arial", 8)
-        a.font = New Font("Arial", 8)
+        Obj2.font = New Font("Arial", 8)
         ReDim Preserve Capteur(UBound(Capteur) + 1)
         If Gamme = Struct_Gamme.Classe_200 Then
             Obj.text = ReadResx("Txt_DLL_RS232_1")
-            a.text = ReadResx("Txt_DLL_RS232_2")
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, a)
+            Obj2.text = ReadResx("Txt_DLL_RS232_2")
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, Obj2)
             ' Row 101 of Obj_Items lists the resource keys in the same order as the two radio
             ' buttons. Both branches must fill slots 0 and 1 so the row always matches the
             ' texts shown.
@@ -71,8 +71,8 @@ Partial Public Class Classe_300
             Obj_Items(101, 1) = "Txt_DLL_RS232_2"
         Else
             Obj.text = ReadResx("Txt_DLL_RS232_3")
-            a.text = ReadResx("Txt_DLL_RS232_4")
-            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, a)
+            Obj2.text = ReadResx("Txt_DLL_RS232_4")
+            Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_103"), 101, 404, typ_Mode.Read_Write, Obj, Me, Obj2)
             Obj_Items(101, 0) = "Txt_DLL_RS232_3"
             Obj_Items(101, 1) = "Txt_DLL_RS232_4"
         End If
@@ -225,13 +225,13 @@ Partial Public Class Classe_300
 
         'Position bp lecture
         Obj = New Windows.Forms.RadioButton
-        a = New Windows.Forms.RadioButton
+        Obj2 = New Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_PositionOn")
-        a.text = ReadResx("Txt_DLL_PositionOff")
+        Obj2.text = ReadResx("Txt_DLL_PositionOff")
         Obj.font = New Font("Arial", 10)
-        a.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(UBound(Capteur) + 1)
-        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Beep_Alarme"), 400, 1600, typ_Mode.Read_Write, Obj, Me, a)
+        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Beep_Alarme"), 400, 1600, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(400) = UBound(Capteur)
         Traduc(400) = "Txt_DLL_Beep_Alarme"
         Obj_Items(400, 0) = "Txt_DLL_PositionOn"
@@ -239,13 +239,13 @@ Partial Public Class Classe_300
 
         'mode securite
         Obj = New Windows.Forms.RadioButton
-        a = New Windows.Forms.RadioButton
+        Obj2 = New Windows.Forms.RadioButton
         Obj.text = ReadResx("Txt_DLL_Securite-")
-        a.text = ReadResx("Txt_DLL_Securite+")
+        Obj2.text = ReadResx("Txt_DLL_Securite+")
         Obj.font = New Font("Arial", 10)
-        a.font = New Font("Arial", 10)
+        Obj2.font = New Font("Arial", 10)
         ReDim Preserve Capteur(UBound(Capteur) + 1)
-        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Securite"), 401, 1604, typ_Mode.Read_Write, Obj, Me, a)
+        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_DLL_Securite"), 401, 1604, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(401) = UBound(Capteur)
         Traduc(401) = "Txt_DLL_Securite"
         Obj_Items(401, 0) = "Txt_DLL_Securite-"
@@ -596,16 +596,16 @@ Partial Public Class Classe_300
         ' by 0.1, as the H2S entry above does.
         Obj.decimalplaces = 1
         Obj.tag = "1"
-        a = New Windows.Forms.NumericUpDown
-        a.font = New Font("Arial", 10)
+        Obj2 = New Windows.Forms.NumericUpDown
+        Obj2.font = New Font("Arial", 10)
         ' The second control shows the same correction in °F, with its range scaled by 1.8 and
         ' no 32 added. For example, the ±50 range becomes ±90.
-        a.maximum = Obj.maximum * 1.8
-        a.minimum = Obj.minimum * 1.8
-        a.decimalplaces = 1
-        a.tag = "°F"
+        Obj2.maximum = Obj.maximum * 1.8
+        Obj2.minimum = Obj.minimum * 1.8
+        Obj2.decimalplaces = 1
+        Obj2.tag = "°F"
         ReDim Preserve Capteur(UBound(Capteur) + 1)
-        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_502"), 502, 2008, typ_Mode.Read_Write, Obj, Me, a)
+        Capteur(UBound(Capteur)) = New Struc_Fonction(ReadResx("Txt_Fct_502"), 502, 2008, typ_Mode.Read_Write, Obj, Me, Obj2)
         Pointeurs(502) = UBound(Capteur)
         Traduc(502) = "Txt_Fct_502"
 
