@@ -5,9 +5,9 @@
 # EPK, HTP300.
 set -eu
 cd "$(dirname "$0")"
-dotnet build 001_LCC300/src/LCC300.vbproj -nologo -v q
+dotnet build LCC300/src/LCC300.vbproj -nologo -v q
 dotnet build stubs/Transmitter/Transmitter.vbproj -nologo -v q
-out=$PWD/001_LCC300/src/bin/Debug/net48
+out=$PWD/LCC300/src/bin/Debug/net48
 mono stubs/Transmitter/bin/Debug/net48/Transmitter.exe "${1:-200_300}" "$out" 1 &
 device=$!
 trap 'kill $device 2>/dev/null; rm -f "$out/COM1"' EXIT INT TERM
